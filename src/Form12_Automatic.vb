@@ -30,6 +30,25 @@ Partial Public Class Form12_Automatic
     Friend WithEvents ListView1 As ListView
 
     ''' <summary>
+    ''' Leert ListView1 und legt die 10 Spalten an, die P05 je Zeile füllt.
+    ''' </summary>
+    Private Sub P01_DetailAnzeigeVorbereiten()
+        With ListView1
+            .Clear()
+            .Columns.Add("Nr.", 40, HorizontalAlignment.Center)
+            .Columns.Add("Start", 40, HorizontalAlignment.Center)
+            .Columns.Add("Ziele", 80, HorizontalAlignment.Center)
+            .Columns.Add("Weg", 40, HorizontalAlignment.Center)
+            .Columns.Add("Züge", 160, HorizontalAlignment.Left)
+            .Columns.Add("Wende", 50, HorizontalAlignment.Center)
+            .Columns.Add("Verz.", 50, HorizontalAlignment.Center)
+            .Columns.Add("Prio", 40, HorizontalAlignment.Center)
+            .Columns.Add("Zielkonflikte", 150, HorizontalAlignment.Left)
+            .Columns.Add("Weichen", 200, HorizontalAlignment.Left)
+        End With
+    End Sub
+
+    ''' <summary>
     ''' Each plan line gives one or more rows. A two-part route gives a combined row plus rows "1"
     ''' and "2". A single or "+" target gives one row. Several alternative targets give a header row
     ''' plus one row per target.

@@ -2,10 +2,10 @@ Option Strict Off
 Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
-Partial Public Module PlanEx_Main
+Partial Public Class PlanEx_Main
 
 	'=== 60 Fahrstrassenkonflikte erzeugen ====================
-	Public Sub P62_ZielKonflikteErmitteln()
+	Public Shared Sub P62_ZielKonflikteErmitteln()
 
 		'=== 62 Fahrstrassenkonflikt auf gleiches Ziel testen =====
 
@@ -507,7 +507,7 @@ Prg_Exit:
 	'begonnen wird oben links abzuarbeiten.
 	'Eine Rückführ-Tabelle wird so erzeugt, dass sich aus der x,y-Gleisadresse
 	'die WeichenID ergibt.
-	Public Sub P63_WeichenNumerierung()
+	Public Shared Sub P63_WeichenNumerierung()
 
 		Dim Symbol As Byte
 		Dim Lfd_WeicheId As Short = 1
@@ -541,7 +541,7 @@ Prg_Exit:
 
 	'jedes belegte Gleissymbol erhält die nächste freie Gleisnummer,
 	'weitergezählt wird um die Anzahl der Einzelgleise dieses Symbols
-	Public Sub P64_EinzelGleisNumerierung()
+	Public Shared Sub P64_EinzelGleisNumerierung()
 
 		Dim Teil As Byte
 		Dim Lfd_GleisNr As Short = 1
@@ -572,4 +572,4 @@ Prg_Exit:
 
 	End Sub
 
-End Module
+End Class

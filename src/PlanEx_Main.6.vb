@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
-Partial Module PlanEx_Main
+Partial Public Class PlanEx_Main
 	
 	'Variable zur Steuerung des Vorschlagsdialoges
 	
@@ -14,7 +14,7 @@ Partial Module PlanEx_Main
 	' entstehen, wird hier eine Kennung gesetzt.
 	
 	'Subprocedure Grundfarben übernehmen
-	Public Sub P43_GrundfarbenUebernehmen()
+	Public Shared Sub P43_GrundfarbenUebernehmen()
 		
 		'Grundfarbe aller vier Symbole ändern
 		Dim MyBitMap As System.Drawing.Graphics
@@ -85,7 +85,7 @@ Partial Module PlanEx_Main
 	End Sub
 	
 	'Subprocedure Parameter lesen und speichern
-	Public Sub P44_ParameterLesen(ByRef MyForm As Form3_Main)
+	Public Shared Sub P44_ParameterLesen(ByRef MyForm As Form3_Main)
 		Dim ParmSatz As String
 		Dim Parameter As String
 		Dim ParmInhalt As String
@@ -207,7 +207,7 @@ Partial Module PlanEx_Main
 	End Sub
 	
 	'Subprocedure Parameter Separieren in Param und Inhalt
-	Public Sub P45_ParmSeparieren(ByRef Parmsatz As String, ByRef Parameter As String, ByRef ParmInhalt As String)
+	Public Shared Sub P45_ParmSeparieren(ByRef Parmsatz As String, ByRef Parameter As String, ByRef ParmInhalt As String)
 		Dim Param1 As String
 		Dim I As Short
 		Dim J As Short
@@ -254,7 +254,7 @@ Partial Module PlanEx_Main
 	End Sub
 	
 	'Subprocedure Anzahl Gleise einer Anlage bei Dateilesen berechnen
-	Public Sub P46_AnzGleiseErmitteln()
+	Public Shared Sub P46_AnzGleiseErmitteln()
 		Dim X As Byte
 		Dim Y As Byte
 		Dim SymId As Byte
@@ -273,7 +273,7 @@ Partial Module PlanEx_Main
 	End Sub
 	
 	'Subprocedure Setzen Pfad des FileSpeicherns
-	Public Sub P50_SaveFileDialog1(ByRef MyForm As Form1_EditMain)
+	Public Shared Sub P50_SaveFileDialog1(ByRef MyForm As Form1_EditMain)
 		Dim PostString As String
 		Dim pos2 As Short
 		Dim pos1 As Short
@@ -318,7 +318,7 @@ Partial Module PlanEx_Main
 	
 	'Subprocedure Schreiben der Anlagendatei, wenn Gleise nicht auf
 	'Frontstufe 0 stehen -> Grundstücksanlage
-	Public Sub P51_AnlagenDateiSchreiben(ByRef MyForm As Form1_EditMain)
+	Public Shared Sub P51_AnlagenDateiSchreiben(ByRef MyForm As Form1_EditMain)
 		
 		'Bei Bildung einer Grundstücks-Übersichtsanlage aus einer planex 2 mit
 		'Originalanlagen oder planex 1 sollen die Gleise auf Stufe 0 gestellt werden
@@ -353,4 +353,4 @@ Partial Module PlanEx_Main
 		DiPla_Index = 0 'incl. der Kennung ob DiPla-Index vorliegt
 		
 	End Sub
-End Module
+End Class

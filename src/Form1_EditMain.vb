@@ -1,0 +1,3 @@
+Public Class Form1_EditMain
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form23
+
+End Class
