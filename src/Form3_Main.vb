@@ -134,7 +134,7 @@ Public Class Form3_Main
             ' ".ini" or ".INI".
             Text = UCase(F2(ivar).Extension)
             If Text = ".DEF" Then
-                Datei = IO.File.OpenText(PlanEx_Main.Pfad_EEP & "\Gleisstile\Gleise\" & F2(ivar).ToString)
+                Datei = IO.File.OpenText(PlanEx_Main.Pfad_EEP & "\Gleisstile\Gleise\" & F2(ivar).Name)
                 ' The loop reads only until ID_CODE. NAME must come before ID_CODE in the file,
                 ' otherwise no name is stored for this style.
                 Do While Datei.Peek > -1
