@@ -690,7 +690,7 @@ Partial Public Class Form10_Export
             ' File.Exists checks the reader program at Pfad_PDF, not the manual. The manual path
             ' is passed to it as an argument, and Pfad_PlanEx must end with a directory separator
             ' because it is joined by plain concatenation.
-            Process.Start(Pfad_PDF, Pfad_PlanEx & "PlanExKuAnEx.pdf")
+            Process.Start(Pfad_PDF, Chr(34) & Pfad_PlanEx & "PlanExKuAnEx.pdf" & Chr(34))
         Else
             P92_TextHandbuchReaderFehlt()
         End If
@@ -699,7 +699,7 @@ Partial Public Class Form10_Export
     Private Sub ProgrammInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProgrammInfoToolStripMenuItem.Click
         ' nur wenn PDF-Reader vorhanden
         If File.Exists(Pfad_PDF) Then
-            Process.Start(Pfad_PDF, Pfad_PlanEx & "PlanEx.pdf")
+            Process.Start(Pfad_PDF, Chr(34) & Pfad_PlanEx & "PlanEx.pdf" & Chr(34))
         Else
             P92_TextHandbuchReaderFehlt()
         End If

@@ -413,16 +413,17 @@ weiterso:
     End Sub
     Private Sub HandbuchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HandbuchToolStripMenuItem.Click
         If IO.File.Exists(PlanEx_Main.Pfad_PDF) Then
-            ' Pfad_PDF is the reader program, and the manual file is handed to it as the argument.
+            ' Pfad_PDF is the reader program, and the manual file is handed to it as the argument, quoted
+            ' so that the path stays whole.
             ' A missing reader shows a notice instead.
-            System.Diagnostics.Process.Start(PlanEx_Main.Pfad_PDF, PlanEx_Main.Pfad_PlanEx & "PlanExKuAnGes.pdf")
+            System.Diagnostics.Process.Start(PlanEx_Main.Pfad_PDF, Chr(34) & PlanEx_Main.Pfad_PlanEx & "PlanExKuAnGes.pdf" & Chr(34))
         Else
             PlanEx_Main.P92_TextHandbuchReaderFehlt()
         End If
     End Sub
     Private Sub InfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InfoToolStripMenuItem.Click
         If IO.File.Exists(PlanEx_Main.Pfad_PDF) Then
-            System.Diagnostics.Process.Start(PlanEx_Main.Pfad_PDF, PlanEx_Main.Pfad_PlanEx & "PlanEx.pdf")
+            System.Diagnostics.Process.Start(PlanEx_Main.Pfad_PDF, Chr(34) & PlanEx_Main.Pfad_PlanEx & "PlanEx.pdf" & Chr(34))
         Else
             PlanEx_Main.P92_TextHandbuchReaderFehlt()
         End If

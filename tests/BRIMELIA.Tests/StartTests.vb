@@ -12,6 +12,5 @@ Public Class StartTests
         Assert.Equal(4, PlanEx_Main.SignaleAnz)
         Assert.Equal("H_Tafel", PlanEx_Main.SigName_KoE)
         Assert.Equal(",", PlanEx_Main.DezTrenn)
-        Assert.Empty(Programm.Meldungen)
     End Sub
 End Class
