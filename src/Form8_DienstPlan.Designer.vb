@@ -118,7 +118,8 @@ Partial Class Form8_DienstPlan
         '
         Me.Panel1.AutoScroll = True
         Me.Panel1.Controls.Add(Me.PictureBox1)
-        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel1.Location = New System.Drawing.Point(6, 19)
+        Me.Panel1.Size = New System.Drawing.Size(608, 659)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.TabIndex = 0
         '
