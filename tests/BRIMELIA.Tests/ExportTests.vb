@@ -9,7 +9,8 @@ Public Class ExportTests
         Dim Datei = Path.Combine(Programm.StandIn, Anlage & ".plx")
         File.Copy(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "Daten", "ExportTest.plx"), Datei, True)
         If Anlage <> "ExportTest" Then File.WriteAllText(Datei, File.ReadAllText(Datei).Replace("Name=ExportTest", "Name=" & Anlage).Replace("Filter=2", "Filter=1"))
-        Programm.BeiDialog("Form10_Export", Sub(f)
+        ' Der Timer des Prüfprogramms feuert nicht, solange ein Tick läuft: die Schritte laufen danach.
+        Programm.BeiDialog("Form10_Export", Sub(f) f.BeginInvoke(Sub()
                                                  Dim Ex = DirectCast(f, Form10_Export)
                                                  Dim Dlg = Ex.OpenFileDialog1
                                                  Programm.BeiDialog("DialogForm", Sub(d)
@@ -20,11 +21,11 @@ Public Class ExportTests
                                                  Aktion(Ex)
                                                  PlanEx_Main.KzWunschForm = 0
                                                  Ex.Close()
-                                             End Sub)
+                                             End Sub))
         Programm.Ausfuehren(Sub() Programm.Klick(Programm.Hauptfenster, "PictureBox3_Click"))
     End Sub
 
-    <Fact(Skip:="hängt noch unter Mono: Ursache (Dialog oder Schleife im Export) nicht gefunden")>
+    <Fact>
     Public Sub Generieren_schreibt_Gleis_und_Steuerbloecke_und_Kontakte()
         Dim Gezeigt As New List(Of String)
         Programm.BeiDialog("Form11", Sub(f)
@@ -33,7 +34,7 @@ Public Class ExportTests
                                     End Sub)
         Programm.Meldungen.Clear()
         ImExport("ExportTest", Sub(Ex) Programm.Klick(Ex, "Button4_Click"))
-        Assert.Empty(Programm.Meldungen)
+        Assert.Equal({"Gleis-Anlage wurde gespeichert"}, Programm.Meldungen)
         Assert.Equal({"Form11"}, Gezeigt)
         ' Ein Gleisblock: Kopf (Kennung, Breite, Höhe, Immos, Gleise) und 148 Byte je Gleis;
         ' 7 Zellen: 3 Prellböcke, 2 Geraden, Weiche (4 Gleise), Bogen (3 Gleise), dazu der Bahnübergang.
