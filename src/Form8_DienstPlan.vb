@@ -202,12 +202,12 @@ Public Class Form8_DienstPlan
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' ganzen Dienstplan auf Widersprüche prüfen
         Dim Fehl As Boolean
-        Dim Liste As String = ""
         P71_DienstplanWiderspruechePruefen("G"c, Fehl)
-        For i As Integer = 0 To DiWid_Index - 1
-            Liste &= vbCrLf & "Zeile " & DiWid_DiPlaZeiQ(i) & " [" & DiWid_DiPlaFilQ(i) & "]  -  Zeile " & DiWid_DiPlaZeiZ(i) & " [" & DiWid_DiPlaFilZ(i) & "]"
-        Next
-        MessageBox.Show(If(Fehl, "Widersprüche im Dienstplan:" & Liste, "Der Dienstplan ist widerspruchsfrei."), "Widerspruchsprüfung", MessageBoxButtons.OK, If(Fehl, MessageBoxIcon.Error, MessageBoxIcon.Information))
+        If Fehl Then
+            Call New Form27().ShowDialog()
+        Else
+            MessageBox.Show("Der Dienstplan ist widerspruchsfrei.", "Widerspruchsprüfung", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
     End Sub
 
     ''' <summary>Index des markierten Gleises zum Buchstaben, sonst -1.</summary>

@@ -86,6 +86,10 @@ Public Class DienstPlanTests
                                 P.DiPla_Filter(1, 0) = "XA***"
                                 P.DiPla_Index = 2
                                 Programm.Meldungen.Clear()
+                                Programm.BeiDialog("Form27", Sub(f)
+                                                                 Programm.Meldungen.Add(String.Join(vbCrLf, CType(f, Form27).ListBox1.Items.Cast(Of String)))
+                                                                 f.Close()
+                                                             End Sub)
                                 Programm.Klick(New Form8_DienstPlan, "Button4_Click")
                             End Sub)
         Assert.Contains("Zeile 1 [S/I = XAEJN]  -  Zeile 2 [S/I = XA***]", Assert.Single(Programm.Meldungen))

@@ -4,11 +4,19 @@ Imports System.Reflection
 Public Class ExportTests
     Private Shared ReadOnly Alle As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
-    ''' <summary>Öffnet den Export wie der Hauptschirm (Bild 3), lädt die Anlage über Datei/Gleisanlage laden und ruft Aktion.</summary>
-    Private Shared Sub ImExport(Anlage As String, Aktion As Action(Of Form10_Export))
+    ''' <summary>Öffnet den Export wie der Hauptschirm (Bild 3), lädt die Anlage über Datei/Gleisanlage laden
+    ''' (Dateiauswahl beantwortet), drückt Generieren und gibt die Texte der gezeigten Form11 oder Form27 (Erwartet) zurück.</summary>
+    Private Shared Function Exportieren(Anlage As String, Erwartet As String, Optional Aendern As Func(Of String, String) = Nothing) As List(Of String)
         Dim Datei = Path.Combine(Programm.StandIn, Anlage & ".plx")
-        File.Copy(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "Daten", "ExportTest.plx"), Datei, True)
-        If Anlage <> "ExportTest" Then File.WriteAllText(Datei, File.ReadAllText(Datei).Replace("Name=ExportTest", "Name=" & Anlage).Replace("Filter=2", "Filter=1"))
+        Dim Text = File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "Daten", "ExportTest.plx")).Replace("Name=ExportTest", "Name=" & Anlage)
+        File.WriteAllText(Datei, If(Aendern Is Nothing, Text, Aendern(Text)))
+        Dim Gezeigt As New List(Of String)
+        Dim Fehler As Exception = Nothing
+        Programm.Meldungen.Clear()
+        Programm.BeiDialog(Erwartet, Sub(f)
+                                         Gezeigt.Add(If(TypeOf f Is Form27, String.Join(vbCrLf, CType(f, Form27).ListBox1.Items.Cast(Of String)), CType(f, Form11).Label1.Text))
+                                         f.Close()
+                                     End Sub)
         ' Der Timer des Prüfprogramms feuert nicht, solange ein Tick läuft: die Schritte laufen danach.
         Programm.BeiDialog("Form10_Export", Sub(f) f.BeginInvoke(Sub()
                                                  Dim Ex = DirectCast(f, Form10_Export)
@@ -16,39 +24,66 @@ Public Class ExportTests
                                                  Programm.BeiDialog("DialogForm", Sub(d)
                                                                                       CType(GetType(FileDialog).GetField("fileNameComboBox", Alle).GetValue(Dlg), ComboBox).Text = Datei
                                                                                       CType(GetType(FileDialog).GetField("openSaveButton", Alle).GetValue(Dlg), Button).PerformClick()
+                                                                                      d.Tag = Nothing
                                                                                   End Sub)
-                                                 Programm.Klick(Ex, "BeendenToolStripMenuItem_Click")
-                                                 Aktion(Ex)
+                                                 Try
+                                                     Programm.Klick(Ex, "BeendenToolStripMenuItem_Click")
+                                                     Programm.Klick(Ex, "Button4_Click")
+                                                 Catch ex2 As Exception
+                                                     Fehler = ex2
+                                                 End Try
                                                  PlanEx_Main.KzWunschForm = 0
                                                  Ex.Close()
+                                                 Ex.Tag = Nothing ' Fenster und Dateiauswahl werden wieder gezeigt
                                              End Sub))
         Programm.Ausfuehren(Sub() Programm.Klick(Programm.Hauptfenster, "PictureBox3_Click"))
-    End Sub
+        If Fehler IsNot Nothing Then Throw New Exception("Fehler im Export", Fehler)
+        Return Gezeigt
+    End Function
+
+    Private Shared Function Gleise(Datei As String, Kennung As Integer) As Integer
+        Dim B = File.ReadAllBytes(Datei)
+        Assert.Equal(Kennung, BitConverter.ToInt32(B, 0))
+        Assert.Equal(20 + BitConverter.ToInt32(B, 16) * 148, B.Length)
+        Return BitConverter.ToInt32(B, 16)
+    End Function
+
+    Private Shared Function Bloecke(Anlage As String, Art As String) As String()
+        Dim Ordner = Programm.StandIn & "/EEP/Blocks/Track_objects_" & Art & "/" & Anlage
+        Return If(Directory.Exists(Ordner), Directory.GetFiles(Ordner), {})
+    End Function
 
     <Fact>
     Public Sub Generieren_schreibt_Gleis_und_Steuerbloecke_und_Kontakte()
-        Dim Gezeigt As New List(Of String)
-        Programm.BeiDialog("Form11", Sub(f)
-                                        Gezeigt.Add("Form11")
-                                        f.Close()
-                                    End Sub)
-        Programm.Meldungen.Clear()
-        ImExport("ExportTest", Sub(Ex) Programm.Klick(Ex, "Button4_Click"))
+        Dim Gezeigt = Exportieren("ExportTest", "Form11")
         Assert.Equal({"Gleis-Anlage wurde gespeichert"}, Programm.Meldungen)
-        Assert.Equal({"Form11"}, Gezeigt)
-        ' Ein Gleisblock: Kopf (Kennung, Breite, Höhe, Immos, Gleise) und 148 Byte je Gleis;
-        ' 7 Zellen: 3 Prellböcke, 2 Geraden, Weiche (4 Gleise), Bogen (3 Gleise), dazu der Bahnübergang.
-        Dim Bl6 = File.ReadAllBytes(Programm.StandIn & "/EEP/Blocks/Track_objects_Track/ExportTest/ExportTest_01.bl6")
-        Assert.Equal(&H364B4C42, BitConverter.ToInt32(Bl6, 0))
-        Assert.Equal(13, BitConverter.ToInt32(Bl6, 16))
-        Assert.Equal(20 + 13 * 148, Bl6.Length)
-        Dim Bl7 = Directory.GetFiles(Programm.StandIn & "/EEP/Blocks/Track_objects_Street/ExportTest", "*.bl7")
-        Assert.NotEmpty(Bl7)
-        For Each f In Bl7
-            Dim B = File.ReadAllBytes(f)
-            Assert.Equal(&H374B4C42, BitConverter.ToInt32(B, 0))
-            Assert.Equal(20 + BitConverter.ToInt32(B, 16) * 148, B.Length)
+        Assert.Contains("Kontakte: 60", Assert.Single(Gezeigt))
+        ' Ein Gleisblock, 148 Byte je Gleis; 7 Zellen: 3 Prellböcke, 2 Geraden, Weiche (4 Gleise),
+        ' Bogen (3 Gleise), dazu der Bahnübergang.
+        Assert.Equal(13, Gleise(Assert.Single(Bloecke("ExportTest", "Track")), &H364B4C42))
+        Assert.Equal({"ExportTest_Main_01.bl7", "ExportTest_SKR_01.bl7", "ExportTest_SKS_01.bl7"}, Bloecke("ExportTest", "Street").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        For Each f In Bloecke("ExportTest", "Street")
+            Gleise(f, &H374B4C42)
         Next
-        Assert.Contains(File.ReadAllLines(PlanEx_Main.Pfad_PlanEx & "Anlagen\ExportTest.plx"), Function(z) z.StartsWith("Kontakt="))
+        Assert.Equal(60, File.ReadAllLines(PlanEx_Main.Pfad_PlanEx & "Anlagen\ExportTest.plx").Count(Function(z) z.StartsWith("Kontakt=")))
+    End Sub
+
+    <Fact>
+    Public Sub Widerspruch_im_Dienstplan_zeigt_Form27_und_schreibt_nichts()
+        Dim Gezeigt = Exportieren("ExportWiderspruch", "Form27", Function(t) t.Replace("Filter=2", "Filter=1"))
+        Assert.Equal("Zeile 1 [S/I = 1]  -  Zeile 2 [S/I = 1]", Assert.Single(Gezeigt))
+        Assert.Empty(Bloecke("ExportWiderspruch", "Track"))
+    End Sub
+
+    ''' <summary>Bauausprägung 1: ohne Bahnübergang und Kontakte; 2: nur Gleisblöcke.</summary>
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub Bauauspraegung_laesst_Bahnuebergang_Steuerbloecke_und_Kontakte_aus(Art As Integer)
+        Dim Anlage = "ExportBau" & Art
+        Assert.Single(Exportieren(Anlage, "Form11", Function(t) t.Replace("BauAuspraegung=0", "BauAuspraegung=" & Art)))
+        Assert.Equal(12, Gleise(Assert.Single(Bloecke(Anlage, "Track")), &H364B4C42))
+        Assert.Equal(If(Art = 1, 3, 0), Bloecke(Anlage, "Street").Length)
+        Assert.DoesNotContain(File.ReadAllLines(Path.Combine(Programm.StandIn, Anlage & ".plx")), Function(z) z.StartsWith("Kontakt="))
     End Sub
 End Class
