@@ -1319,7 +1319,7 @@ Partial Public Class Form10_Export
         '********************************************
         KontaktPhase = KontaktPhase + 1
         For DiPla_Index_Gl = 0 To DiPla_Index - 1
-            If Not DiPla_ZweitWeg(DiPla_Index_Gl) Then Exit For
+            If Not DiPla_ZweitWeg(DiPla_Index_Gl) Then Continue For
             ZielMax = 0
             ' The loop leaves i on the first 128 marker after index 0; index 0 itself is never
             ' tested. The second half starts at the element after the marker.

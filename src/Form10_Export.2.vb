@@ -512,6 +512,7 @@ Partial Public Class Form10_Export
             Exit Sub
         End If
 
+        KzFehler = False
         ' ohne egal welchen Dienstplan geht es nicht
         If BauAuspraegung <> 2 Then
             If DiPla_Index < 1 Then

@@ -47,11 +47,8 @@ Partial Public Class Form10_Export
                 ' held before.
                 AnzGemZielKonflikt += 1
                 m += 1
-            Else
-                ' Only the counts of non-shared conflicts are reset here. Shared ones keep their
-                ' count in the field.
-                AnzZielKonfliktVerwend(k) = 0
             End If
+            AnzZielKonfliktVerwend(k) = 0
         Next
 
         'Neuer redundanter Teil erstellen. Alle redundanten Weichenstraßenroutinen, die nur in (+)-Wegen verwendet werden löschen und einmalig mit richtungsunterscheidung aufnehmen

@@ -401,7 +401,7 @@ nx02_ZiffZehner:
         P51_EinzelStrassenBlock("M", PlanEx_Main.GlAnl_Name & "_Main", PlanEx_Main.AnzBl_Main, PlanEx_Main.AnzSK_Main, PlanEx_Main.SteuStr_MainX_Low, PlanEx_Main.SteuStr_MainX_High, PlanEx_Main.SteuStr_MainY_Low, PlanEx_Main.SteuStr_MainY_High)
         If KzFehler Then Exit Sub
 
-        Mid(PlanEx_Main.Anlage_Version, 60, 2) = PlanEx_Main.AnzBl_Main.ToString("00")
+        Mid(PlanEx_Main.Anlage_Version, 54, 2) = PlanEx_Main.AnzBl_Main.ToString("00")
 
         ProgressBar2.Value = 10000
 

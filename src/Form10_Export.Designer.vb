@@ -558,7 +558,7 @@ Partial Public Class Form10_Export
         '
         'Form10_Export
         '
-        Me.ClientSize = New System.Drawing.Size(1016, 734)
+        Me.ClientSize = New System.Drawing.Size(1272, 990)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox3)
