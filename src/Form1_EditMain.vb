@@ -16,6 +16,7 @@ Public Class Form1_EditMain
         ' Verschiebung der Werte für verschiedene Bildspeichergrößen (wie Form10_Export)
         DiffBreite = CShort(BildBreite - 1024)
         DiffHöhe = CShort(BildHöhe - 768)
+        Me.ClientSize = New System.Drawing.Size(1016 + DiffBreite, 740 + DiffHöhe)
         Me.GroupBox4.Size = New System.Drawing.Size(666 + DiffBreite, 604 + DiffHöhe)
         Me.Panel1.Size = New System.Drawing.Size(638 + DiffBreite, 567 + DiffHöhe)
         Me.VScrollBar1.Location = New System.Drawing.Point(646 + DiffBreite, 16)
