@@ -310,10 +310,10 @@ Partial Public Class Form12_Automatic
 
         NeuDateiName = ""
         Finalzeichen = Len(GlAnl_EEPAnlage)
-        ' "_Neu" is inserted before every dot. For example, "Anlage.anl3" becomes
+        ' "_Neu" is inserted before the last dot. For example, "Anlage.anl3" becomes
         ' "Anlage_Neu.anl3".
         For Einzelzeichen = 1 To Finalzeichen
-            If Mid(GlAnl_EEPAnlage, Einzelzeichen, 1) = "." Then ' 26.08.08
+            If Einzelzeichen = InStrRev(GlAnl_EEPAnlage, ".") Then ' 26.08.08
                 NeuDateiName = NeuDateiName & "_Neu"
             End If
             NeuDateiName = NeuDateiName & Mid(GlAnl_EEPAnlage, Einzelzeichen, 1)

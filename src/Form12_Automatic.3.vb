@@ -112,10 +112,10 @@ Partial Public Class Form12_Automatic
 
             Anz_Chars = Len(GlAnl_EEPAnlage)
 
-            ' Inserts "_Neu" before every "." in the path, so "Anlage.anl" becomes
+            ' Inserts "_Neu" before the last "." in the path, so "Anlage.anl" becomes
             ' "Anlage_Neu.anl" and the source file is left as it is.
             For k = 1 To Anz_Chars
-                If Mid(GlAnl_EEPAnlage, k, 1) = "." Then ZielPfad += "_Neu"
+                If k = InStrRev(GlAnl_EEPAnlage, ".") Then ZielPfad += "_Neu"
                 ZielPfad += Mid(GlAnl_EEPAnlage, k, 1)
             Next k
 

@@ -525,9 +525,9 @@ Partial Public Class Form12_Automatic
         SigEin = False
         'Dateierzeugung des PlanEx-Spiegels bestimmen und Dateierzeugung vorbereiten:
         For y = 1 To Len(GlAnl_EEPAnlage)
-            ' The output name is the layout file name with "_Neu" placed before every dot,
-            ' including dots in folder names; "Plan.xml" becomes "Plan_Neu.xml".
-            If Mid(GlAnl_EEPAnlage, y, 1) = "." Then
+            ' The output name is the layout file name with "_Neu" placed before the last dot;
+            ' "Plan.xml" becomes "Plan_Neu.xml".
+            If y = InStrRev(GlAnl_EEPAnlage, ".") Then
                 Write_Document = Write_Document & "_Neu"
             End If
             Write_Document = Write_Document & Mid(GlAnl_EEPAnlage, y, 1)

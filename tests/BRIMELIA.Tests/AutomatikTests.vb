@@ -1,0 +1,56 @@
+Imports System.Xml
+
+Public Class AutomatikTests
+    Private Shared F As Form12_Automatic
+
+    ''' <summary>Automatik öffnen, die exportierte Beispiel-Anlage laden und die Beispiel-Anlage des Simulators wählen.</summary>
+    Private Shared Function Vorbereiten() As String
+        Dim EEPAnlage = Programm.StandIn & "/EEP/Anlagen/Beispiel.anl3"
+        Programm.Ausfuehren(Sub() If F Is Nothing Then F = New Form12_Automatic : F.Show())
+        Datei(F.OpenFileDialog1, PlanEx_Main.Pfad_PlanEx.Replace("\", "/") & "Anlagen/Beispiel.plx", "Button6_Click")
+        Datei(F.OpenFileDialog2, EEPAnlage, "Button4_Click")
+        Programm.Meldungen.Clear()
+        Return EEPAnlage.Replace(".anl3", "_Neu.anl3")
+    End Function
+
+    ''' <summary>Klickt Routine und wählt im Dateidialog Pfad (Monos Dialog: Namensfeld füllen, Öffnen drücken).</summary>
+    Private Shared Sub Datei(Dialog As FileDialog, Pfad As String, Routine As String)
+        Programm.BeiDialog("DialogForm", Sub(d)
+                                             Dim Feld = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dialog)
+                                             CType(Feld("fileNameComboBox"), Control).Text = Pfad
+                                             CType(Feld("openSaveButton"), Button).PerformClick()
+                                         End Sub)
+        Programm.Ausfuehren(Sub() Programm.Klick(F, Routine))
+    End Sub
+
+    <Fact>
+    Public Sub Automatisieren_schreibt_Kontakte_Signale_und_Schaltautos()
+        Dim NeuDatei = Vorbereiten()
+        'XX        Assert.Equal("Beispiel", F.TextBox1.Text)
+        File.Delete(NeuDatei)
+        Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
+        Dim Ergebnis = Programm.Meldungen.ToList()
+        Assert.Contains("Beispiel_Neu.anl3", Ergebnis.Last())
+        Dim Doc As New XmlDocument
+        Doc.Load(NeuDatei)
+        ' Weichen-Gleis 3: zwei Weichenkontakte auf Gleis 2 verweisen auf sein neues Kontakt-Ziel
+        Dim Ziel = Doc.SelectSingleNode("//Gleis[@GleisID='3']/KontaktZiel").InnerText
+        Assert.Equal(2, Doc.SelectNodes("//Gleis[@GleisID='2']/Kontakt[@KontaktZiel='" & Ziel & "']").Count)
+        Assert.Equal("#ICE", Doc.SelectSingleNode("//Gleis[@GleisID='2']/Kontakt/@ZugKennung").Value)
+        ' Signal-Kontakt auf Gleis 7: Meldung mit Kontakt-Ziel und Signal
+        Dim Meldung = Doc.SelectSingleNode("//Gleis[@GleisID='4']/Meldung")
+        Assert.Equal("HP01_Form", Meldung.Attributes("name").Value)
+        Assert.NotNull(Meldung.SelectSingleNode("Signal"))
+        ' Schaltauto auf dem Steuergleis S1 (GleisID 6)
+        Assert.Equal("6", Doc.SelectSingleNode("//Zugverband[@name='#SchaltAuto']/Gleisort/@GleisID").Value)
+        ' Gleise neu gestaltet, Versionskontrollen entfernt
+        Assert.Equal("5", Doc.SelectSingleNode("//Gleis[@GleisID='1']/@stil").Value)
+        Assert.Equal("901", Doc.SelectSingleNode("//Gleis[@GleisID='6']/@stil").Value)
+        Assert.Null(Doc.SelectSingleNode("//Gleis[@GleisID='5']"))
+        ' ein zweiter Lauf ergibt dasselbe
+        Dim Erster = File.ReadAllText(NeuDatei)
+        File.Delete(NeuDatei)
+        Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
+        Assert.Equal(Erster, File.ReadAllText(NeuDatei))
+    End Sub
+End Class
