@@ -339,12 +339,13 @@ Partial Public Class Form12_Automatic
         Koinf_Ind(Ind) = Koinf_Ind(Ind) + 1
         ' The row grows before it is full. With Koinf_Dim 10, storing into column 9 raises the
         ' index to 10, so the dimension and the column bound become 20. ReDim Preserve can only
-        ' change the last dimension, so the row count stays 26. Koinf_Dim is a Byte, so growing
-        ' past 255 throws OverflowException.
+        ' change the last dimension, so the row count stays 26 and the shared column bound never
+        ' shrinks below a longer row. Koinf_Dim is a Byte, so growing past 255 throws
+        ' OverflowException.
         If Koinf_Ind(Ind) > Koinf_Dim(Ind) - 1 Then
             Koinf_Dim(Ind) = Koinf_Dim(Ind) + 10
-            ReDim Preserve Koinf_Zug(25, Koinf_Dim(Ind))
-            ReDim Preserve Koinf_SIR(25, Koinf_Dim(Ind))
+            ReDim Preserve Koinf_Zug(25, Math.Max(Koinf_Dim(Ind), UBound(Koinf_Zug, 2)))
+            ReDim Preserve Koinf_SIR(25, Math.Max(Koinf_Dim(Ind), UBound(Koinf_SIR, 2)))
         End If
 
     End Sub
@@ -411,7 +412,7 @@ Partial Public Class Form12_Automatic
                 ' trimmed path are dropped: "...\Anlagen\Test.abcd" shows "Test". Without
                 ' "Anlagen\", TextBox1 keeps its old text. Fewer than five characters after it
                 ' make the length negative, and Mid throws ArgumentException.
-                If Mid(PlanEx_Main.GlAnl_EEPAnlage, x, 8) = "Anlagen\" Then
+                If Replace(Mid(PlanEx_Main.GlAnl_EEPAnlage, x, 8), "/", "\") = "Anlagen\" Then
                     TextBox1.Text = Mid(PlanEx_Main.GlAnl_EEPAnlage, x + 8, Len(RTrim(PlanEx_Main.GlAnl_EEPAnlage)) - x - 12)
                 End If
             Next

@@ -6,7 +6,11 @@ Public Class AutomatikTests
     ''' <summary>Automatik öffnen, die exportierte Beispiel-Anlage laden und die Beispiel-Anlage des Simulators wählen.</summary>
     Private Shared Function Vorbereiten() As String
         Dim EEPAnlage = Programm.StandIn & "/EEP/Anlagen/Beispiel.anl3"
-        Programm.Ausfuehren(Sub() If F Is Nothing Then F = New Form12_Automatic : F.Show())
+        Programm.Ausfuehren(Sub()
+                                If F IsNot Nothing Then F.Close()
+                                F = New Form12_Automatic
+                                F.Show()
+                            End Sub)
         Datei(F.OpenFileDialog1, PlanEx_Main.Pfad_PlanEx.Replace("\", "/") & "Anlagen/Beispiel.plx", "Button6_Click")
         Datei(F.OpenFileDialog2, EEPAnlage, "Button4_Click")
         Programm.Meldungen.Clear()
@@ -26,7 +30,7 @@ Public Class AutomatikTests
     <Fact>
     Public Sub Automatisieren_schreibt_Kontakte_Signale_und_Schaltautos()
         Dim NeuDatei = Vorbereiten()
-        'XX        Assert.Equal("Beispiel", F.TextBox1.Text)
+        Assert.Equal("Beispiel", F.TextBox1.Text)
         File.Delete(NeuDatei)
         Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
         Dim Ergebnis = Programm.Meldungen.ToList()
@@ -52,5 +56,36 @@ Public Class AutomatikTests
         File.Delete(NeuDatei)
         Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
         Assert.Equal(Erster, File.ReadAllText(NeuDatei))
+    End Sub
+
+    <Fact>
+    Public Sub Versionskontrolle_meldet_Ftext_ueber_Form24()
+        For Each Fall In {("/ME/", 1, False, "nicht exportiert"), ("/EX/", 2, True, "Gleis-Blöcke")}
+            Dim NeuDatei = Vorbereiten()
+            File.Delete(NeuDatei)
+            Mid(PlanEx_Main.Anlage_Version, 27, 4) = Fall.Item1
+            Mid(PlanEx_Main.Anlage_Version, 51, 2) = "02"
+            Dim Text = "", Details = False
+            Programm.BeiDialog("Form24", Sub(d)
+                                             Text = CType(d, Form24).Label1.Text
+                                             Details = CType(d, Form24).Button2.Visible
+                                             d.Close()
+                                         End Sub)
+            Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
+            Assert.Equal(Fall.Item2, Form12_Automatic.Ftext)
+            Assert.Equal(Fall.Item3, Details)
+            Assert.Contains(Fall.Item4, Text)
+            Assert.False(File.Exists(NeuDatei))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Kontakt_ohne_Ziel_meldet_P18()
+        Dim NeuDatei = Vorbereiten()
+        File.Delete(NeuDatei)
+        PlanEx_Main.Tak_ZielAdresse(1) = 99
+        Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
+        Assert.Contains("Ziel-Adresse 99 ", Programm.Meldungen.Single())
+        Assert.False(File.Exists(NeuDatei))
     End Sub
 End Class
