@@ -148,10 +148,10 @@ Partial Public Class Form12_Automatic
             Exit Sub
         End If
         Try
-            Endgleis = Asc(UCase(InputBox("Buchstabe des Start-/Ziel-Gleises, nach dem ausgerichtet wird (A - Z):", "Ausrichten", "A"))) - 65
+            Endgleis = Asc(UCase(InputBox("End-Gleis (A - Z):", "Ausrichten", "A"))) - 65
             If StaZi_Gleis_X(Endgleis) = 255 Then Exit Sub
-            PosX = CSng(InputBox("X-Position dieses Gleises in der EEP-Anlage (m):", "Ausrichten", Plx_NeuePos_X.ToString))
-            PosY = CSng(InputBox("Y-Position dieses Gleises in der EEP-Anlage (m):", "Ausrichten", Plx_NeuePos_Y.ToString))
+            PosX = CSng(InputBox("X-Position in EEP (m):", "Ausrichten", Plx_NeuePos_X.ToString))
+            PosY = CSng(InputBox("Y-Position in EEP (m):", "Ausrichten", Plx_NeuePos_Y.ToString))
         Catch
             Exit Sub
         End Try
