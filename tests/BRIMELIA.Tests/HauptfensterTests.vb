@@ -26,3 +26,23 @@ Public Class HauptfensterTests
         Assert.Contains("Acrobat Reader", Programm.Meldungen(0))
     End Sub
 End Class
+
+Public Class ModulKetteTests
+    <Fact>
+    Public Sub Modul_oeffnet_das_gewuenschte_naechste_und_kehrt_sonst_zurueck()
+        Dim Gesehen As New List(Of String)
+        Programm.BeiDialog("Form10_Export", Sub(f)
+                                                Gesehen.Add(f.Name & ":" & PlanEx_Main.KzWunschForm)
+                                                Programm.Klick(f, "Button3_Click") ' zum Automodul
+                                            End Sub)
+        Programm.BeiDialog("Form12_Automatic", Sub(f)
+                                                   Gesehen.Add(f.Name & ":" & PlanEx_Main.KzWunschForm)
+                                                   f.Close()
+                                               End Sub)
+        PlanEx_Main.KzWunschForm = 0
+        Programm.Ausfuehren(Sub() Programm.Klick(Programm.Hauptfenster, "Label3_Click"))
+        Assert.Equal({"Form10_Export:0", "Form12_Automatic:0"}, Gesehen)
+        Assert.Equal(0, PlanEx_Main.KzWunschForm)
+        Assert.True(PlanEx_Main.KzAutoForm)
+    End Sub
+End Class
