@@ -32,15 +32,15 @@ Public Class EditorTests
 
     ''' <summary>
     ''' Gleis y=10 (x 5..12) mit Weiche (6,10) nach Südost, Diagonale (7,11), Bogen (8,12) in Gleis
-    ''' y=12 (x 9..12) mit Prellbock (13,12). Ausrichtung W+R = 1, O+R = 2.
+    ''' y=12 (x 9..12) mit Prellbock (13,12). Ausrichtung W+R = 1 (Weiche, Zungen im Westen), O+R = 2.
     ''' </summary>
     Private Shared Sub Bahnhof(f As Form1_EditMain)
         f.RadioButton4.Checked = True
-        Setze(f, 2, 7, 11)
-        Setze(f, 1, 8, 12)
+        Setze(f, 4, 6, 10)
         Setze(f, 3, 13, 12)
         f.RadioButton2.Checked = True
-        Setze(f, 4, 6, 10)
+        Setze(f, 2, 7, 11)
+        Setze(f, 1, 8, 12)
         Setze(f, 0, 5, 10, 7, 10, 8, 10, 9, 10, 10, 10, 11, 10, 12, 10, 9, 12, 10, 12, 11, 12, 12, 12)
         f.RadioButton1.Checked = True
         f.RadioButton3.Checked = True
@@ -59,8 +59,8 @@ Public Class EditorTests
                             End Sub)
         Assert.Equal({"Gleis-Anlage wurde gespeichert"}, Programm.Meldungen)
         Dim Inhalt = File.ReadAllText(Datei)
-        Assert.Contains("GleisSymbol=X=006,Y=010,Sym=04,Ausr=2", Inhalt)
-        Assert.Contains("GleisSymbol=X=008,Y=012,Sym=01,Ausr=1", Inhalt)
+        Assert.Contains("GleisSymbol=X=006,Y=010,Sym=04,Ausr=1", Inhalt)
+        Assert.Contains("GleisSymbol=X=008,Y=012,Sym=01,Ausr=2", Inhalt)
 
         Programm.Ausfuehren(Sub()
                                 f.P06_AnlageOeffnen(Datei)
@@ -71,9 +71,9 @@ Public Class EditorTests
         Dim Zellen = Enumerable.Range(0, 101 * 101).Where(Function(i) PlanEx_Main.GlAnl_GleisSymbol(i \ 101, i Mod 101) <> 255).ToList()
         Assert.Equal(15, Zellen.Count)
         Assert.Equal(4, PlanEx_Main.GlAnl_GleisSymbol(6, 10))
-        Assert.Equal(2, PlanEx_Main.GlAnl_Ausrichtung(6, 10))
+        Assert.Equal(1, PlanEx_Main.GlAnl_Ausrichtung(6, 10))
         Assert.Equal(2, PlanEx_Main.GlAnl_GleisSymbol(7, 11))
-        Assert.Equal(1, PlanEx_Main.GlAnl_Ausrichtung(7, 11))
+        Assert.Equal(2, PlanEx_Main.GlAnl_Ausrichtung(7, 11))
         Assert.Equal(3, PlanEx_Main.GlAnl_GleisSymbol(13, 12))
     End Sub
 
@@ -121,13 +121,13 @@ Public Class EditorTests
                             End Sub)
         Assert.Equal(6, PlanEx_Main.Block_Funkt)
         ' Quelle bleibt, Ziel ist oben/unten gespiegelt: y 10..12 -> 22..20, Ausrichtung 0<->1, 2<->3
-        Assert.Equal(2, PlanEx_Main.GlAnl_Ausrichtung(6, 10))
+        Assert.Equal(1, PlanEx_Main.GlAnl_Ausrichtung(6, 10))
         Assert.Equal(4, PlanEx_Main.GlAnl_GleisSymbol(6, 22))
-        Assert.Equal(3, PlanEx_Main.GlAnl_Ausrichtung(6, 22))
+        Assert.Equal(0, PlanEx_Main.GlAnl_Ausrichtung(6, 22))
         Assert.Equal(2, PlanEx_Main.GlAnl_GleisSymbol(7, 21))
-        Assert.Equal(0, PlanEx_Main.GlAnl_Ausrichtung(7, 21))
+        Assert.Equal(3, PlanEx_Main.GlAnl_Ausrichtung(7, 21))
         Assert.Equal(1, PlanEx_Main.GlAnl_GleisSymbol(8, 20))
-        Assert.Equal(0, PlanEx_Main.GlAnl_Ausrichtung(8, 20))
+        Assert.Equal(3, PlanEx_Main.GlAnl_Ausrichtung(8, 20))
         Assert.Equal(0, PlanEx_Main.GlAnl_GleisSymbol(12, 20))
         Assert.False(PlanEx_Main.KzSaveStop)      ' die gespiegelte Kopie ist gültig angeschlossen
     End Sub

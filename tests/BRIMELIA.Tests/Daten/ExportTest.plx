@@ -29,13 +29,13 @@ AnzSKR=0000
 AnzSKM=0000
 BauAuspraegung=0
 Version=MTS000-V1.0.000/TT.MM.JJJJ/ME/TT.MM.JJJJ/HH.MM.SS/nn/nn/nn/nn
-GleisSymbol=X=010,Y=010,Sym=03,Ausr=0,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
+GleisSymbol=X=010,Y=010,Sym=03,Ausr=2,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
 GleisSymbol=X=011,Y=010,Sym=00,Ausr=0,Mark=0,Fehl=000,StartZiel=000,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=1
 GleisSymbol=X=012,Y=010,Sym=04,Ausr=0,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
 GleisSymbol=X=013,Y=010,Sym=00,Ausr=0,Mark=0,Fehl=000,StartZiel=001,AlsZielDefiniert=1,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
-GleisSymbol=X=014,Y=010,Sym=03,Ausr=2,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
+GleisSymbol=X=014,Y=010,Sym=03,Ausr=0,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
 GleisSymbol=X=013,Y=009,Sym=01,Ausr=3,Mark=0,Fehl=000,StartZiel=002,AlsZielDefiniert=1,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
-GleisSymbol=X=014,Y=009,Sym=03,Ausr=2,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
+GleisSymbol=X=014,Y=009,Sym=03,Ausr=0,Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0
 StaZiGleis=X=011,Y=010
 StaZiGleis=X=013,Y=010
 StaZiGleis=X=013,Y=009
