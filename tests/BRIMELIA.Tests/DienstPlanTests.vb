@@ -27,7 +27,7 @@ Public Class DienstPlanTests
                                     End Sub)
         Programm.Ausfuehren(Sub()
                                 Anlage()
-                                P.KzDienstForm = True
+                                P.KzEditForm = False : P.KzDienstForm = True
                                 P.GlAnl_Name = "DienstTest"
                                 Dim F As New Form8_DienstPlan
                                 F.P10_StartZielMarkieren(1, 5)

@@ -57,7 +57,7 @@ Public NotInheritable Class Programm
     ''' <summary>Beantwortet offene Dialoge: MessageBoxen werden notiert und geschlossen.</summary>
     Private Shared Sub DialogeBeantworten(sender As Object, e As EventArgs)
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not F.Visible OrElse F.Tag Is "beantwortet" Then Continue For
+            If Not F.Visible OrElse Not F.Modal OrElse F.Tag Is "beantwortet" Then Continue For
             Dim Name = F.GetType().Name
             Dim Antwort = Antworten.FirstOrDefault(Function(a) a.Key = Name)
             If Antwort.Value IsNot Nothing Then
@@ -72,7 +72,7 @@ Public NotInheritable Class Programm
         Next
     End Sub
 
-    ''' <summary>Die nächste sichtbare Form dieses Typnamens wird an Antwort übergeben.</summary>
+    ''' <summary>Die nächste sichtbare modale Form dieses Typnamens wird an Antwort übergeben.</summary>
     Public Shared Sub BeiDialog(TypName As String, Antwort As Action(Of Form))
         Ausfuehren(Sub() Antworten.Add(New KeyValuePair(Of String, Action(Of Form))(TypName, Antwort)))
     End Sub
