@@ -12,5 +12,11 @@ Public Class StartTests
         Assert.Equal(4, PlanEx_Main.SignaleAnz)
         Assert.Equal("H_Tafel", PlanEx_Main.SigName_KoE)
         Assert.Equal(",", PlanEx_Main.DezTrenn)
+        ' Blockparameter aus Einstellungen (nach dem zuletzt gelesenen Winkel): gerades Gleis und seine Anschlüsse
+        Dim Laenge = {8048.84F, 4011.84F, 2660.56F}(PlanEx_Main.ParmWinkel)
+        Assert.Equal(Laenge, PlanEx_Main.GBlock_Laenge(0, 0, 0))
+        Assert.Equal(Laenge, PlanEx_Main.GBlock_Adresse(0, 2, 0))
+        Assert.Equal(5, PlanEx_Main.GBlock_Ext_Anf(0, 0, 0))
+        Assert.Equal(2, PlanEx_Main.GBlock_Ext_End(0, 0, 0))
     End Sub
 End Class
