@@ -143,7 +143,7 @@ Public Class Form8_DienstPlan
             MessageBox.Show("Bitte ein markiertes Start-Gleis und passende Ziel-Gleise (Alternativ-Ziele 1 bis 8, Ziel + Folgeziel 2, Zweitweg 1) angeben!", "Korrektur erforderlich", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        P21_ZeileLoeschen(d)
+        P55_DienstPlanZeileLoeschen(d)
         DiPla_StartGleis(d) = CByte(s)
         DiPla_ZielGleisPlus(d) = RadioButton2.Checked
         DiPla_ZweitWeg(d) = RadioButton3.Checked
@@ -153,7 +153,7 @@ Public Class Form8_DienstPlan
             Dim Von As Byte = If(DiPla_ZielGleisPlus(d) And z = 1, DiPla_ZielGleise(d, 0), CByte(s))
             If t < 0 Or t = s OrElse Not P30_WegErmitteln(d, z, Von, CByte(t), DiPla_ZweitWeg(d)) Then
                 MessageBox.Show("Vom Gleis " & Chr(65 + Von) & " führt kein " & If(DiPla_ZweitWeg(d), "zweiter ", "") & "Weg zum Ziel-Gleis " & Ziele(z) & "!", "Korrektur erforderlich", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                P21_ZeileLoeschen(d)
+                P55_DienstPlanZeileLoeschen(d)
                 Exit Sub
             End If
         Next
@@ -164,7 +164,7 @@ Public Class Form8_DienstPlan
         Dim Filter As New Form9
         Filter.ShowDialog()
         If Not DiPla_StartZiel_OK Then
-            P21_ZeileLoeschen(d)
+            P55_DienstPlanZeileLoeschen(d)
             Exit Sub
         End If
         DiPla_Index = CByte(d + 1)
@@ -177,7 +177,7 @@ Public Class Form8_DienstPlan
         ' letzten Eintrag löschen
         If DiPla_Index = 0 Then Exit Sub
         DiPla_Index = CByte(DiPla_Index - 1)
-        P21_ZeileLoeschen(DiPla_Index)
+        P55_DienstPlanZeileLoeschen(DiPla_Index)
         P22_ZieleMarkieren()
         P01_PlanZeichnen()
         P02_ListeAnzeigen()
@@ -216,27 +216,6 @@ Public Class Form8_DienstPlan
         If b < 0 Or b > 25 Then Return -1
         Return If(StaZi_Gleis_X(b) = 255, -1, b)
     End Function
-
-    Private Sub P21_ZeileLoeschen(ByVal d As Byte)
-        DiPla_StartGleis(d) = 255
-        DiPla_ZielGleisPlus(d) = False
-        DiPla_ZweitWeg(d) = False
-        DiPla_RichtUmkehr(d) = False
-        DiPla_Verzoegerung(d) = 0
-        DiPla_Prioritaet(d) = False
-        DiPla_StandFilter(d) = False
-        DiPla_RoutenFilter(d) = False
-        For z As Integer = 0 To 7
-            DiPla_ZielGleise(d, z) = 255
-            For k As Integer = 0 To 25
-                DiPla_WeiStraKonflikte(d, z, k) = 999
-            Next
-        Next
-        For f As Integer = 0 To DiPla_DimFilter
-            DiPla_Filter(d, f) = "        "
-        Next
-        P67_WegeTabelleGrundstellen(d)
-    End Sub
 
     ''' <summary>GlAnl_Ziel: Ziel-Gleise aller Einträge markieren.</summary>
     Private Sub P22_ZieleMarkieren()

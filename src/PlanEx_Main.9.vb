@@ -27,49 +27,11 @@ Partial Public Class PlanEx_Main
 #Region "P55_DienstPlanLoeschen"
 
     Public Shared Sub P55_DienstPlanLoeschen()
-        Dim i, j As Byte
         Dim dp, zg, st As Short
 
         'Dienstplandaten löschen
         For dp = 0 To 100
-            ' 255 and "X" are the empty values for tracks and route steps, and 999 is the empty
-            ' value for counters and conflicts.
-            DiPla_StartGleis(dp) = 255
-            DiPla_ZielGleisPlus(dp) = False
-            DiPla_ZweitWeg(dp) = False
-            DiPla_RichtUmkehr(dp) = False
-            DiPla_Verzoegerung(dp) = 0
-            DiPla_Prioritaet(dp) = False
-            DiPla_StandFilter(dp) = False
-            DiPla_RoutenFilter(dp) = False
-
-            For i = 0 To 7
-                DiPla_ZielGleise(dp, i) = 255
-
-                For j = 0 To DiPla_DimWeg
-                    DiPla_Weg_X(dp, i, j) = 255
-                    DiPla_Weg_Y(dp, i, j) = 255
-                    DiPla_Weg_N(dp, i, j) = False
-                    DiPla_Weg_M(dp, i, j) = False
-                    DiPla_Weg_S(dp, i, j) = False
-                    DiPla_Weg_V(dp, i, j) = "X"c
-                    DiPla_Weg_W(dp, i, j) = "X"c
-                    DiPla_Weg_R(dp, i, j) = "X"c
-                    DiPla_Weg_K(dp, i, j) = 999
-                Next j
-
-                For j = 0 To 25
-                    DiPla_WeiStraKonflikte(dp, i, j) = 999
-                    DiPla_WeiStraKonflikteWeg1(dp, j) = 999
-                    DiPla_WeiStraKonflikteWeg2(dp, j) = 999
-                    DiPla_GemWeiStraKonflikte(dp, j) = 999
-                Next j
-            Next i
-
-            For j = 0 To DiPla_DimFilter
-                ' The filter is reset to eight spaces rather than an empty string.
-                DiPla_Filter(dp, j) = "        "
-            Next j
+            P55_DienstPlanZeileLoeschen(dp)
         Next dp
 
 
@@ -91,6 +53,49 @@ Partial Public Class PlanEx_Main
         ' data.
         AnzZiele = 0
         AnzZielKonflikte = 0
+    End Sub
+
+    ''' <summary>Setzt eine Zeile des Dienstplans auf die Leerwerte (von P55 und vom Dienstplan-Editor genutzt).</summary>
+    Public Shared Sub P55_DienstPlanZeileLoeschen(ByVal dp As Short)
+        Dim i, j As Byte
+        ' 255 and "X" are the empty values for tracks and route steps, and 999 is the empty
+        ' value for counters and conflicts.
+        DiPla_StartGleis(dp) = 255
+        DiPla_ZielGleisPlus(dp) = False
+        DiPla_ZweitWeg(dp) = False
+        DiPla_RichtUmkehr(dp) = False
+        DiPla_Verzoegerung(dp) = 0
+        DiPla_Prioritaet(dp) = False
+        DiPla_StandFilter(dp) = False
+        DiPla_RoutenFilter(dp) = False
+
+        For i = 0 To 7
+            DiPla_ZielGleise(dp, i) = 255
+
+            For j = 0 To DiPla_DimWeg
+                DiPla_Weg_X(dp, i, j) = 255
+                DiPla_Weg_Y(dp, i, j) = 255
+                DiPla_Weg_N(dp, i, j) = False
+                DiPla_Weg_M(dp, i, j) = False
+                DiPla_Weg_S(dp, i, j) = False
+                DiPla_Weg_V(dp, i, j) = "X"c
+                DiPla_Weg_W(dp, i, j) = "X"c
+                DiPla_Weg_R(dp, i, j) = "X"c
+                DiPla_Weg_K(dp, i, j) = 999
+            Next j
+
+            For j = 0 To 25
+                DiPla_WeiStraKonflikte(dp, i, j) = 999
+                DiPla_WeiStraKonflikteWeg1(dp, j) = 999
+                DiPla_WeiStraKonflikteWeg2(dp, j) = 999
+                DiPla_GemWeiStraKonflikte(dp, j) = 999
+            Next j
+        Next i
+
+        For j = 0 To DiPla_DimFilter
+            ' The filter is reset to eight spaces rather than an empty string.
+            DiPla_Filter(dp, j) = "        "
+        Next j
     End Sub
 
 #End Region
