@@ -24,7 +24,6 @@ Public Class ExportTests
                                                  Programm.BeiDialog("DialogForm", Sub(d)
                                                                                       CType(GetType(FileDialog).GetField("fileNameComboBox", Alle).GetValue(Dlg), ComboBox).Text = Datei
                                                                                       CType(GetType(FileDialog).GetField("openSaveButton", Alle).GetValue(Dlg), Button).PerformClick()
-                                                                                      d.Tag = Nothing ' dieselbe Dateiauswahl kommt wieder
                                                                                   End Sub)
                                                  Try
                                                      Programm.Klick(Ex, "BeendenToolStripMenuItem_Click")
@@ -35,11 +34,7 @@ Public Class ExportTests
                                                  PlanEx_Main.KzWunschForm = 0
                                                  Ex.Close()
                                              End Sub))
-        Programm.Ausfuehren(Sub()
-                                ' Form3_Main zeigt immer dasselbe Exportfenster: es gilt wieder als unbeantwortet.
-                                CType(GetType(Form3_Main).GetField("Form_Export", Alle).GetValue(Programm.Hauptfenster), Form).Tag = Nothing
-                                Programm.Klick(Programm.Hauptfenster, "PictureBox3_Click")
-                            End Sub)
+        Programm.Ausfuehren(Sub() Programm.Klick(Programm.Hauptfenster, "PictureBox3_Click"))
         If Fehler IsNot Nothing Then Throw New Exception("Fehler im Export", Fehler)
         Return Gezeigt
     End Function

@@ -23,6 +23,12 @@ Public NotInheritable Class Programm
     Private Shared StartFehler As Exception
 
     Private Shared UiThread As Thread
+    ''' <summary>Gesetzt, wenn eine Aktion zu lange wartet: der Timer schließt dann die offenen modalen Formen.</summary>
+    Private Shared Abbrechen As Boolean
+    Private Shared ReadOnly Geschlossen As New List(Of String)
+    ''' <summary>Die sichtbaren beantworteten Formen; eine wiederverwendete Form (Form3_Main zeigt dieselben
+    ''' Module immer wieder) gilt nach dem Schließen wieder als unbeantwortet.</summary>
+    Private Shared ReadOnly Beantwortete As New List(Of Form)
 
     ''' <summary>Startet den UI-Thread beim ersten Gebrauch (nicht im Shared Sub New: der UI-Thread liest die Felder dieser Klasse).</summary>
     Private Shared Sub Starten()
@@ -56,16 +62,23 @@ Public NotInheritable Class Programm
 
     ''' <summary>Beantwortet offene Dialoge: MessageBoxen werden notiert und geschlossen.</summary>
     Private Shared Sub DialogeBeantworten(sender As Object, e As EventArgs)
+        Beantwortete.RemoveAll(Function(b) Not b.Visible)
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not F.Visible OrElse Not F.Modal OrElse F.Tag Is "beantwortet" Then Continue For
+            If Not F.Visible OrElse Not F.Modal Then Continue For
             Dim Name = F.GetType().Name
+            If Abbrechen Then
+                Geschlossen.Add(Name)
+                F.Close()
+                Continue For
+            End If
+            If Beantwortete.Contains(F) Then Continue For
             Dim Antwort = Antworten.FirstOrDefault(Function(a) a.Key = Name)
             If Antwort.Value IsNot Nothing Then
-                F.Tag = "beantwortet"
+                Beantwortete.Add(F)
                 Antworten.Remove(Antwort)
                 Antwort.Value.Invoke(F)
             ElseIf Name = "MessageBoxForm" Then
-                F.Tag = "beantwortet"
+                Beantwortete.Add(F)
                 Meldungen.Add(CStr(F.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F)))
                 F.Close()
             End If
@@ -74,20 +87,33 @@ Public NotInheritable Class Programm
 
     ''' <summary>Die nächste sichtbare modale Form dieses Typnamens wird an Antwort übergeben.</summary>
     Public Shared Sub BeiDialog(TypName As String, Antwort As Action(Of Form))
-        Ausfuehren(Sub() Antworten.Add(New KeyValuePair(Of String, Action(Of Form))(TypName, Antwort)))
+        Starten()
+        Huelle.Invoke(Sub() Antworten.Add(New KeyValuePair(Of String, Action(Of Form))(TypName, Antwort)))
     End Sub
 
-    ''' <summary>Führt Aktion auf dem UI-Thread aus (auch wenn sie modal wartet) und gibt Fehler weiter.</summary>
+    ''' <summary>Führt Aktion auf dem UI-Thread aus (auch wenn sie modal wartet) und gibt Fehler weiter. Bleibt
+    ''' ein Dialog ohne Antwort, schließt der Timer die offenen modalen Formen und der Test schlägt fehl.
+    ''' Nicht gebrauchte Antworten gelten danach nicht mehr.</summary>
     Public Shared Sub Ausfuehren(Aktion As Action)
         Starten()
         Dim Fehler As Exception = Nothing
-        Huelle.Invoke(Sub()
-                          Try
-                              Aktion()
-                          Catch ex As Exception
-                              Fehler = ex
-                          End Try
-                      End Sub)
+        Geschlossen.Clear()
+        Dim Fertig = Huelle.BeginInvoke(Sub()
+                                            Try
+                                                Aktion()
+                                            Catch ex As Exception
+                                                Fehler = ex
+                                            Finally
+                                                Antworten.Clear()
+                                                Beantwortete.RemoveAll(Function(b) Not b.Visible)
+                                                Abbrechen = False
+                                            End Try
+                                        End Sub)
+        If Not Fertig.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(3)) Then
+            Abbrechen = True
+            Fertig.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(1))
+            Throw New TimeoutException("Dialog ohne Antwort, geschlossen: " & String.Join(", ", Geschlossen))
+        End If
         If Fehler IsNot Nothing Then Throw New Exception("Fehler im UI-Thread", Fehler)
     End Sub
 
