@@ -275,7 +275,7 @@ Public Class Form2_EditNeu
           MessageBox.Show("Die Breite einer Gleis-Anlage muss zwischen 4,5 und 454,5 Meter festgelegt werden!")
           e.Cancel = True
           ' The fallback maximum 454.5 comes with its warning 454.5 / 5 * 4 = 363.6.
-          Me.TextBox7.Text = "454.500"
+          Me.TextBox7.Text = (454.5).ToString("##0.000")
           Me.TextBox8.Text = (363.6).ToString("###0.000")
           Exit Sub
         End If
@@ -311,7 +311,7 @@ Public Class Form2_EditNeu
           'Warnwert darf nicht höher als 4/5 * 100% des "Max. zulässig"-Wertes sein
           MessageBox.Show("Der Grenzwert soll 4/5 des Maximalwertes nicht übersteigen!")
           e.Cancel = True
-          Me.TextBox8.Text = "360.000"
+          Me.TextBox8.Text = (360).ToString("##0.000")
           Exit Sub
         End If
       Catch

@@ -92,12 +92,28 @@ Public Class EditorTests
         Programm.Ausfuehren(Sub()
                                 Klicke(f, 7, 11)                         ' Diagonale anwählen ...
                                 Programm.Klick(f, "Button16_Click")      ' ... und löschen
-                                Programm.Klick(f, "ValidierenToolStripMenuItem_Click")
+                                PlanEx_Main.P52_AnlagenValidierung(f)
                                 f.Close()
                             End Sub)
         Assert.True(PlanEx_Main.KzSaveStop)
         Assert.Equal(8, PlanEx_Main.GlAnl_FehlerNr(6, 10))
         Assert.Equal({"Nr.008;X=006;Y=010", "Nr.008;X=008;Y=012"}, Liste.Select(Function(z) z.Substring(0, 18)))
+    End Sub
+
+    <Fact>
+    Public Sub Neue_Anlage_nimmt_ihre_zurueckgesetzte_Breite_an()
+        Dim Abgelehnt As New List(Of Boolean)
+        Programm.Ausfuehren(Sub()
+                                Dim d As New Form2_EditNeu
+                                d.TextBox7.Text = "500"
+                                For i = 1 To 2                   ' 500 abgelehnt, dann der zurückgesetzte Wert
+                                    Dim e As New System.ComponentModel.CancelEventArgs
+                                    d.GetType().GetMethod("TextBox7_Validating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.TextBox7, e})
+                                    Abgelehnt.Add(e.Cancel)
+                                Next
+                                d.Dispose()
+                            End Sub)
+        Assert.Equal({True, False}, Abgelehnt)
     End Sub
 
     <Fact>
