@@ -26,7 +26,6 @@ Partial Class Form1_EditMain
         Me.ÖffnenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SpeichernToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SpeichernUnterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ValidierenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BlockModusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZoomPlusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZoomMinusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -131,11 +130,6 @@ Partial Class Form1_EditMain
         Me.SpeichernUnterToolStripMenuItem.Name = "SpeichernUnterToolStripMenuItem"
         Me.SpeichernUnterToolStripMenuItem.Text = "Speichern unter..."
         '
-        'ValidierenToolStripMenuItem
-        '
-        Me.ValidierenToolStripMenuItem.Name = "ValidierenToolStripMenuItem"
-        Me.ValidierenToolStripMenuItem.Text = "Validieren"
-        '
         'BlockModusToolStripMenuItem
         '
         Me.BlockModusToolStripMenuItem.CheckOnClick = True
@@ -154,7 +148,7 @@ Partial Class Form1_EditMain
         '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NeuToolStripMenuItem, Me.ÖffnenToolStripMenuItem, Me.SpeichernToolStripMenuItem, Me.SpeichernUnterToolStripMenuItem, Me.ValidierenToolStripMenuItem, Me.BlockModusToolStripMenuItem, Me.ZoomPlusToolStripMenuItem, Me.ZoomMinusToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NeuToolStripMenuItem, Me.ÖffnenToolStripMenuItem, Me.SpeichernToolStripMenuItem, Me.SpeichernUnterToolStripMenuItem, Me.BlockModusToolStripMenuItem, Me.ZoomPlusToolStripMenuItem, Me.ZoomMinusToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         Me.DateiToolStripMenuItem.Text = "Datei"
         '
@@ -789,7 +783,6 @@ Partial Class Form1_EditMain
     Friend WithEvents ÖffnenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SpeichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SpeichernUnterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ValidierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BlockModusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ZoomPlusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ZoomMinusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

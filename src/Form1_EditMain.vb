@@ -50,6 +50,13 @@ Public Class Form1_EditMain
         P10_ZoomStufenEinst(Me)
         PictureBox8.Size = New System.Drawing.Size(101 * GrPlanQua, 101 * GrPlanQua)
         PictureBox8.Image = New System.Drawing.Bitmap(101 * GrPlanQua, 101 * GrPlanQua)
+        ' Pfeil = ein Quadrat, Seitenklick = der sichtbare Teil; der Schieber reicht genau bis zum Planende
+        HScrollBar3.Maximum = 101 * GrPlanQua - 1
+        HScrollBar3.SmallChange = GrPlanQua
+        HScrollBar3.LargeChange = Panel1.Width
+        VScrollBar1.Maximum = 101 * GrPlanQua - 1
+        VScrollBar1.SmallChange = GrPlanQua
+        VScrollBar1.LargeChange = Panel1.Height
         If BildAlt IsNot Nothing Then BildAlt.Dispose()
         P11_EditBereichGrundst(Me)
         P12_EditBereichFuellen(Me)
@@ -228,6 +235,7 @@ Public Class Form1_EditMain
 
         If BlockModusToolStripMenuItem.Checked Then
             P30_BlockEdit(Me)
+            PictureBox8.Refresh()
             Exit Sub
         End If
 
@@ -336,16 +344,9 @@ Public Class Form1_EditMain
         If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' P50 sucht die Pfadstufe "Anlagen\"; Mono liefert den Pfad mit "/"
             SaveFileDialog1.FileName = SaveFileDialog1.FileName.Replace("/"c, "\"c)
+            ' Nach der Ablehnung des Pfades durch P50 (kein "Anlagen\") wird nichts geschrieben
             P50_SaveFileDialog1(Me)
-            P07_AnlageSpeichern()
-        End If
-    End Sub
-
-    Private Sub ValidierenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ValidierenToolStripMenuItem.Click
-        P52_AnlagenValidierung(Me)
-        If Not KzSaveStop Then
-            P12_EditBereichFuellen(Me)
-            MessageBox.Show("Die Gleis-Anlage [" & GlAnl_Name & "] ist gültig.", "Hinweis", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If InStr(GlAnl_PfadName, "Anlagen\") > 0 Then P51_AnlagenDateiSchreiben(Me)
         End If
     End Sub
 
