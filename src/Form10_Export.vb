@@ -312,7 +312,7 @@ Partial Public Class Form10_Export
     Dim Kon_Filter As String
     Dim Kon_Route As String
 
-    Dim WeichenTab(83) As String
+    Friend Shared WeichenTab(83) As String
 
     ''' <summary>
     ''' Shared, so there is one copy for all instances of this form, and the values outlive any

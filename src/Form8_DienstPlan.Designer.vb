@@ -42,8 +42,6 @@ Partial Class Form8_DienstPlan
         Me.RadioButton3 = New System.Windows.Forms.RadioButton()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
-        Me.Button4 = New System.Windows.Forms.Button()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
@@ -222,22 +220,6 @@ Partial Class Form8_DienstPlan
         Me.Button2.TabIndex = 3
         Me.Button2.Text = "Letzten Eintrag löschen"
         '
-        'Button3
-        '
-        Me.Button3.Location = New System.Drawing.Point(825, 186)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(175, 26)
-        Me.Button3.TabIndex = 4
-        Me.Button3.Text = "Dienstplan löschen"
-        '
-        'Button4
-        '
-        Me.Button4.Location = New System.Drawing.Point(640, 218)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(175, 26)
-        Me.Button4.TabIndex = 5
-        Me.Button4.Text = "Widersprüche prüfen"
-        '
         'ListView1
         '
         Me.ListView1.FullRowSelect = True
@@ -264,8 +246,6 @@ Partial Class Form8_DienstPlan
         Me.ClientSize = New System.Drawing.Size(1010, 740)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ListView1)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
@@ -308,8 +288,6 @@ Partial Class Form8_DienstPlan
     Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents ListView1 As System.Windows.Forms.ListView
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog

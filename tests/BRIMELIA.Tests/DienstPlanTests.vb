@@ -67,31 +67,17 @@ Public Class DienstPlanTests
                                 Assert.True(Form8_DienstPlan.P30_WegErmitteln(0, 1, 0, 2, False))
                                 Assert.False(Form8_DienstPlan.P30_WegErmitteln(0, 2, 0, 3, False))
                                 Assert.False(Form8_DienstPlan.P30_WegErmitteln(0, 3, 0, 1, True))
+                                ' Einfache Kreuzungsweiche (Symbol 9) statt der Weiche: von A (West-Mitte) nur geradeaus,
+                                ' von E (3,6) über West-Süd nach Ost-Mitte oder Ost-Nord (Weichentabelle 090OSM/090OSN)
+                                P.GlAnl_GleisSymbol(4, 5) = 9 : P.GlAnl_Ausrichtung(4, 5) = 0
+                                P.GlAnl_GleisSymbol(3, 6) = 2 : P.GlAnl_Ausrichtung(3, 6) = 0
+                                F.P10_StartZielMarkieren(3, 6)
+                                Assert.False(Form8_DienstPlan.P30_WegErmitteln(0, 4, 0, 2, False))
+                                Assert.True(Form8_DienstPlan.P30_WegErmitteln(0, 5, 4, 2, False))
                             End Sub)
         Dim Weg = Function(z As Integer) String.Concat(Enumerable.Range(0, 6).Select(Function(j) P.DiPla_Weg_X(0, z, j) & "/" & P.DiPla_Weg_Y(0, z, j) & P.DiPla_Weg_R(0, z, j) & P.DiPla_Weg_W(0, z, j) & P.DiPla_Weg_V(0, z, j) & " "))
         Assert.Equal("2/5OMP 3/5OMP 4/5OMA 5/5OMP 6/5OMP 255/255XXX ", Weg(0))
         Assert.Equal("2/5OMP 3/5OMP 4/5ONA 5/4OMP 6/4OMP 255/255XXX ", Weg(1))
-    End Sub
-
-    <Fact>
-    Public Sub Pruefung_meldet_Widerspruch_zweier_Eintraege_vom_selben_Startgleis()
-        Programm.Ausfuehren(Sub()
-                                P.P55_DienstPlanLoeschen()
-                                For d = 0 To 1
-                                    P.DiPla_StartGleis(d) = 0
-                                    P.DiPla_ZielGleise(d, 0) = CByte(d + 1)
-                                    P.DiPla_Weg_R(d, 0, 0) = "O"c
-                                Next
-                                P.DiPla_Filter(0, 0) = "XAEJN"
-                                P.DiPla_Filter(1, 0) = "XA***"
-                                P.DiPla_Index = 2
-                                Programm.Meldungen.Clear()
-                                Programm.BeiDialog("Form27", Sub(f)
-                                                                 Programm.Meldungen.Add(String.Join(vbCrLf, CType(f, Form27).ListBox1.Items.Cast(Of String)))
-                                                                 f.Close()
-                                                             End Sub)
-                                Programm.Klick(New Form8_DienstPlan, "Button4_Click")
-                            End Sub)
-        Assert.Contains("Zeile 1 [S/I = XAEJN]  -  Zeile 2 [S/I = XA***]", Assert.Single(Programm.Meldungen))
+        Assert.Equal("4/5ONA 5/4OMP 6/4OMP 255/255XXX 255/255XXX 255/255XXX ", Weg(5))
     End Sub
 End Class
