@@ -513,6 +513,9 @@ Partial Public Class Form10_Export
         End If
 
         KzFehler = False
+        ' P74 reads 0 as "no contact placed on this start track yet": cleared per run, so every run
+        ' on the same layout writes the same contacts.
+        ReDim StaZi_KontaktAdr(25)
         ' ohne egal welchen Dienstplan geht es nicht
         If BauAuspraegung <> 2 Then
             If DiPla_Index < 1 Then
