@@ -156,10 +156,10 @@ Partial Public Class Form10_Export
                    Y_Adr <= yh And Y_Adr >= yl Then
                     Gleissymbol = GlAnl_GleisSymbol(X_Adr, Y_Adr)
                     KonAnfAusr = GlAnl_Ausrichtung(X_Adr, Y_Adr)
-                    If s >= 12 And Gleissymbol >= 12 Then       'Unterscheidung Bahnhof- / Weichengleis
-                        ' When both this cell and the neighbour are station symbols (12 and up),
-                        ' the start links to the last part of the neighbour's station track. That
-                        ' relies on AnzBahnstGleise from the latest P11 call.
+                    If Gleissymbol >= 12 And UrAdrAusricht = 4 Then       'Unterscheidung Bahnhof- / Weichengleis
+                        ' Reaching a station cell from its east side, the start links to the last
+                        ' part of its station track. That relies on AnzBahnstGleise from the P11
+                        ' call for that cell, just before this one in the row.
                         VerbAnf_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + (AnzBahnstGleise - 1)
                     Else
                         ' The GlNrTab offset picks the part inside the neighbour cell from its
@@ -219,11 +219,11 @@ Partial Public Class Form10_Export
                     'End-Verbindung ist zu setzen
                     Gleissymbol = GlAnl_GleisSymbol(X_Adr, Y_Adr)
                     KonAnfAusr = GlAnl_Ausrichtung(X_Adr, Y_Adr)
-                    ' The end test looks only at the neighbour's symbol. Symbols 15 and up take
-                    ' signature entry 0, 12 to 14 link to the last station part, and lower ones
-                    ' use the GlNrTab offset.
+                    ' Symbols 15 and up take signature entry 0, 12 to 14 reached from their east
+                    ' side link to the last station part, and all others use the GlNrTab offset
+                    ' (0, the first part, on a station's west side).
                     If Gleissymbol < 15 Then
-                        If Gleissymbol < 12 Then                    'Unterscheidung Bahnhof- / Weichengleis
+                        If Gleissymbol < 12 Or UrAdrAusricht = 1 Then                    'Unterscheidung Bahnhof- / Weichengleis
                             VerbEnd_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + GlNrTab(Gleissymbol, KonAnfAusr, UrAdrAusricht)
                         Else
                             VerbEnd_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + (AnzBahnstGleise - 1)
@@ -350,7 +350,12 @@ Partial Public Class Form10_Export
                     If j = 0 Then
                         Gleissymbol = GlAnl_GleisSymbol(X_Adr, Y_Adr)
                         KonAnfAusr = GlAnl_Ausrichtung(X_Adr, Y_Adr)
-                        VerbAnf_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + GlNrTab(Gleissymbol, KonAnfAusr, 4) + j
+                        If Gleissymbol >= 12 Then
+                            ' A station cell to the west ends on this side with its last part.
+                            VerbAnf_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + (AnzBahnstGleise - 1)
+                        Else
+                            VerbAnf_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + GlNrTab(Gleissymbol, KonAnfAusr, 4) + j
+                        End If
                     Else
                         Gleissymbol = 12
                         KonAnfAusr = 0
@@ -378,9 +383,8 @@ Partial Public Class Form10_Export
                     If GlSym_BahnstGlTeile(j + 1) = 0 Or j > 9 Then
                         VerbEnd_ID = GlAnl_LfdGlId_TeilBl(X_Adr, Y_Adr) + GlNrTab(Gleissymbol, KonAnfAusr, 1)
                     Else
-                        ' For j > 0 the start link is Gleis_ID - 1, so adding 2 gives Gleis_ID +
-                        ' 1, the next part of this station track.
-                        VerbEnd_ID = VerbAnf_ID + 2
+                        ' The next part of this station track.
+                        VerbEnd_ID = Gleis_ID + 1
                     End If
                     VerbEnd_Sig = LfdSigNr(VerbEnd_ID)
                     P15_KorrFolgeEnd(s, r, i, Gleissymbol, KonAnfAusr, 1, ErstFolge2)

@@ -78,6 +78,23 @@ Public Class ExportTests
         Assert.Empty(Bloecke("ExportWiderspruch", "Track"))
     End Sub
 
+    ''' <summary>Bahnsteige zu 3 Teilen (LaengeBahnst 200) hinter dem Bogen und hinter der Geraden, dort zwei
+    ''' nebeneinander, Prellböcke östlich: jedes Gleis verweist mit Anfang und Ende auf das Gleis, das dort anstößt.</summary>
+    <Fact>
+    Public Sub Bahnsteige_verweisen_auf_die_anstossenden_Gleise()
+        Dim Rest = ",Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0" & vbCrLf
+        Exportieren("ExportBahnsteig", "Form11", Function(t) t.Replace("LaengeBahnst=0000,00", "LaengeBahnst=0200,00").Replace("GlxHigh=014", "GlxHigh=016") _
+            .Replace("X=014,Y=010,Sym=03", "X=014,Y=010,Sym=12").Replace("X=014,Y=009,Sym=03", "X=014,Y=009,Sym=12").Replace("StaZiGleis=X=011",
+                "GleisSymbol=X=015,Y=010,Sym=13,Ausr=0" & Rest & "GleisSymbol=X=016,Y=010,Sym=03,Ausr=0" & Rest & "GleisSymbol=X=015,Y=009,Sym=03,Ausr=0" & Rest & "StaZiGleis=X=011"))
+        Dim Datei = Assert.Single(Bloecke("ExportBahnsteig", "Track"))
+        ' Zeile 9: Bogen 1-3, Bahnsteig 4-6, Prellbock 7; Zeile 10: Prellbock 8, Gerade 9, Weiche 10-13, Gerade 14,
+        ' Bahnsteige 15-17 und 18-20, Prellbock 21; dazu der Bahnübergang. Anfang-/End-Verweis: Byte 104/116 des Gleises.
+        Assert.Equal(22, Gleise(Datei, &H364B4C42))
+        Dim B = File.ReadAllBytes(Datei)
+        Assert.Equal({"4/2", "1/3", "2/13", "1/5", "4/6", "5/7", "6/0", "9/0", "8/10", "9/11", "10/14", "10/13", "12/3", "11/15", "14/16", "15/17", "16/18", "17/19", "18/20", "19/21", "20/0"},
+                     Enumerable.Range(0, 21).Select(Function(n) BitConverter.ToInt32(B, 20 + n * 148 + 104) & "/" & BitConverter.ToInt32(B, 20 + n * 148 + 116)))
+    End Sub
+
     ''' <summary>Bauausprägung 1: ohne Bahnübergang und Kontakte; 2: nur Gleisblöcke.</summary>
     <Theory>
     <InlineData(1)>
