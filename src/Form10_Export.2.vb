@@ -67,6 +67,11 @@ Partial Public Class Form10_Export
         Me.Label11.Location = New System.Drawing.Point(25, CInt(612 + DiffHöhe / 2))
         Me.GroupBox8.Location = New System.Drawing.Point(13, CInt(213 + DiffHöhe / 2))
         Me.GroupBox9.Location = New System.Drawing.Point(13, CInt(385 + DiffHöhe / 2))
+        ' The plans are drawn into images of the pictures' designer sizes, made once for the form.
+        If Me.PictureBox1.Image Is Nothing Then
+            Me.PictureBox1.Image = New System.Drawing.Bitmap(Me.PictureBox1.Width, Me.PictureBox1.Height)
+            Me.PictureBox2.Image = New System.Drawing.Bitmap(Me.PictureBox2.Width, Me.PictureBox2.Height)
+        End If
 
 
         ' Gleisplan und Dienstplan-Name im Titel anzeigen

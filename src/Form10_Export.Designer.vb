@@ -161,9 +161,9 @@ Partial Public Class Form10_Export
         '
         'ZalbeLioToolStripMenuItem
         '
-        Me.ZalbeLioToolStripMenuItem.Visible = False
         Me.ZalbeLioToolStripMenuItem.Name = "ZalbeLioToolStripMenuItem"
         Me.ZalbeLioToolStripMenuItem.Text = "ZalbeLio"
+        Me.ZalbeLioToolStripMenuItem.Visible = False
         '
         'GroupBox1
         '
@@ -176,12 +176,12 @@ Partial Public Class Form10_Export
         '
         'Button1
         '
-        Me.Button1.UseVisualStyleBackColor = True
         Me.Button1.Location = New System.Drawing.Point(8, 18)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(84, 28)
         Me.Button1.TabIndex = 2
         Me.Button1.Text = "Editor"
+        Me.Button1.UseVisualStyleBackColor = True
         '
         'GroupBox2
         '
@@ -194,12 +194,12 @@ Partial Public Class Form10_Export
         '
         'Button2
         '
-        Me.Button2.UseVisualStyleBackColor = True
         Me.Button2.Location = New System.Drawing.Point(8, 18)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(84, 28)
         Me.Button2.TabIndex = 4
         Me.Button2.Text = "Dienstplan"
+        Me.Button2.UseVisualStyleBackColor = True
         '
         'GroupBox3
         '
@@ -212,12 +212,12 @@ Partial Public Class Form10_Export
         '
         'Button3
         '
-        Me.Button3.UseVisualStyleBackColor = True
         Me.Button3.Location = New System.Drawing.Point(8, 18)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(84, 28)
         Me.Button3.TabIndex = 6
         Me.Button3.Text = "Automatik"
+        Me.Button3.UseVisualStyleBackColor = True
         '
         'GroupBox8
         '
@@ -245,13 +245,13 @@ Partial Public Class Form10_Export
         '
         'TextBox1
         '
-        Me.TextBox1.ReadOnly = True
         Me.TextBox1.BackColor = System.Drawing.Color.White
-        Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox1.Location = New System.Drawing.Point(54, 19)
         Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.ReadOnly = True
         Me.TextBox1.Size = New System.Drawing.Size(40, 20)
         Me.TextBox1.TabIndex = 9
+        Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label2
         '
@@ -263,13 +263,13 @@ Partial Public Class Form10_Export
         '
         'TextBox2
         '
-        Me.TextBox2.ReadOnly = True
         Me.TextBox2.BackColor = System.Drawing.Color.White
-        Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox2.Location = New System.Drawing.Point(54, 45)
         Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.ReadOnly = True
         Me.TextBox2.Size = New System.Drawing.Size(40, 20)
         Me.TextBox2.TabIndex = 11
+        Me.TextBox2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label3
         '
@@ -281,13 +281,13 @@ Partial Public Class Form10_Export
         '
         'TextBox4
         '
-        Me.TextBox4.ReadOnly = True
         Me.TextBox4.BackColor = System.Drawing.Color.White
-        Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox4.Location = New System.Drawing.Point(54, 71)
         Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.ReadOnly = True
         Me.TextBox4.Size = New System.Drawing.Size(40, 20)
         Me.TextBox4.TabIndex = 13
+        Me.TextBox4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label4
         '
@@ -331,13 +331,13 @@ Partial Public Class Form10_Export
         '
         'TextBox9
         '
-        Me.TextBox9.ReadOnly = True
         Me.TextBox9.BackColor = System.Drawing.Color.White
-        Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox9.Location = New System.Drawing.Point(54, 19)
         Me.TextBox9.Name = "TextBox9"
+        Me.TextBox9.ReadOnly = True
         Me.TextBox9.Size = New System.Drawing.Size(40, 20)
         Me.TextBox9.TabIndex = 18
+        Me.TextBox9.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label5
         '
@@ -349,13 +349,13 @@ Partial Public Class Form10_Export
         '
         'TextBox5
         '
-        Me.TextBox5.ReadOnly = True
         Me.TextBox5.BackColor = System.Drawing.Color.White
-        Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox5.Location = New System.Drawing.Point(54, 45)
         Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.ReadOnly = True
         Me.TextBox5.Size = New System.Drawing.Size(40, 20)
         Me.TextBox5.TabIndex = 20
+        Me.TextBox5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label6
         '
@@ -367,13 +367,13 @@ Partial Public Class Form10_Export
         '
         'TextBox6
         '
-        Me.TextBox6.ReadOnly = True
         Me.TextBox6.BackColor = System.Drawing.Color.White
-        Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox6.Location = New System.Drawing.Point(54, 71)
         Me.TextBox6.Name = "TextBox6"
+        Me.TextBox6.ReadOnly = True
         Me.TextBox6.Size = New System.Drawing.Size(40, 20)
         Me.TextBox6.TabIndex = 22
+        Me.TextBox6.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label7
         '
@@ -385,18 +385,18 @@ Partial Public Class Form10_Export
         '
         'TextBox7
         '
-        Me.TextBox7.ReadOnly = True
         Me.TextBox7.BackColor = System.Drawing.Color.White
-        Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox7.Location = New System.Drawing.Point(54, 97)
         Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.ReadOnly = True
         Me.TextBox7.Size = New System.Drawing.Size(40, 20)
         Me.TextBox7.TabIndex = 24
+        Me.TextBox7.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'ProgressBar2
         '
-        Me.ProgressBar2.Maximum = 10000
         Me.ProgressBar2.Location = New System.Drawing.Point(6, 134)
+        Me.ProgressBar2.Maximum = 10000
         Me.ProgressBar2.Name = "ProgressBar2"
         Me.ProgressBar2.Size = New System.Drawing.Size(88, 18)
         Me.ProgressBar2.TabIndex = 25
@@ -411,13 +411,13 @@ Partial Public Class Form10_Export
         '
         'TextBox11
         '
-        Me.TextBox11.ReadOnly = True
         Me.TextBox11.BackColor = System.Drawing.Color.White
-        Me.TextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox11.Location = New System.Drawing.Point(28, 581)
         Me.TextBox11.Name = "TextBox11"
+        Me.TextBox11.ReadOnly = True
         Me.TextBox11.Size = New System.Drawing.Size(30, 20)
         Me.TextBox11.TabIndex = 27
+        Me.TextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label10
         '
@@ -429,13 +429,13 @@ Partial Public Class Form10_Export
         '
         'TextBox10
         '
-        Me.TextBox10.ReadOnly = True
         Me.TextBox10.BackColor = System.Drawing.Color.White
-        Me.TextBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox10.Location = New System.Drawing.Point(75, 581)
         Me.TextBox10.Name = "TextBox10"
+        Me.TextBox10.ReadOnly = True
         Me.TextBox10.Size = New System.Drawing.Size(30, 20)
         Me.TextBox10.TabIndex = 29
+        Me.TextBox10.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Label11
         '
@@ -447,18 +447,18 @@ Partial Public Class Form10_Export
         '
         'TextBox12
         '
-        Me.TextBox12.ReadOnly = True
         Me.TextBox12.BackColor = System.Drawing.Color.White
-        Me.TextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.TextBox12.Location = New System.Drawing.Point(15, 631)
         Me.TextBox12.Name = "TextBox12"
+        Me.TextBox12.ReadOnly = True
         Me.TextBox12.Size = New System.Drawing.Size(90, 20)
         Me.TextBox12.TabIndex = 31
+        Me.TextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'Button4
         '
-        Me.Button4.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Button4.BackColor = System.Drawing.Color.Lime
+        Me.Button4.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Button4.ForeColor = System.Drawing.Color.Black
         Me.Button4.Location = New System.Drawing.Point(12, 666)
         Me.Button4.Name = "Button4"
@@ -487,8 +487,6 @@ Partial Public Class Form10_Export
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = New System.Drawing.Bitmap(1212, 1212)
-        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Normal
         Me.PictureBox1.Location = New System.Drawing.Point(-230, -520)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(1212, 1212)
@@ -529,8 +527,6 @@ Partial Public Class Form10_Export
         '
         'PictureBox2
         '
-        Me.PictureBox2.Image = New System.Drawing.Bitmap(3060, 1212)
-        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Normal
         Me.PictureBox2.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(3060, 1212)
@@ -574,10 +570,10 @@ Partial Public Class Form10_Export
         Me.Controls.Add(Me.GroupBox4)
         Me.Controls.Add(Me.GroupBox5)
         Me.Controls.Add(Me.MenuStrip1)
+        Me.Location = New System.Drawing.Point(0, 0)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "Form10_Export"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
-        Me.Location = New System.Drawing.Point(0, 0)
         Me.Text = "Export"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
