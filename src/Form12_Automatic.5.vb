@@ -393,6 +393,10 @@ Partial Public Class Form12_Automatic
             'Merker initialisieren
             HoechsteZugID = 0
             KzAusrichtErfolgt = False
+            ' Die Ausrichtung der vorigen Anlage gilt nicht für die neue
+            Plx_Endgleis = 0
+            Plx_NeuePos_X = 0
+            Plx_NeuePos_Y = 0
             KzFensterAnmKont = False
             InfoZuDenAnmeldeKontaktenToolStripMenuItem.ForeColor = Color.Gray
 
@@ -412,7 +416,7 @@ Partial Public Class Form12_Automatic
                 ' trimmed path are dropped: "...\Anlagen\Test.abcd" shows "Test". Without
                 ' "Anlagen\", TextBox1 keeps its old text. Fewer than five characters after it
                 ' make the length negative, and Mid throws ArgumentException.
-                If Replace(Mid(PlanEx_Main.GlAnl_EEPAnlage, x, 8), "/", "\") = "Anlagen\" Then
+                If Mid(PlanEx_Main.GlAnl_EEPAnlage, x, 8) = "Anlagen\" Then
                     TextBox1.Text = Mid(PlanEx_Main.GlAnl_EEPAnlage, x + 8, Len(RTrim(PlanEx_Main.GlAnl_EEPAnlage)) - x - 12)
                 End If
             Next

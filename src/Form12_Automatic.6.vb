@@ -139,6 +139,11 @@ Partial Public Class Form12_Automatic
         End If
     End Sub
 
+    Private Sub OpenFileDialog2_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog2.FileOk
+        ' P91 sucht die Pfadstufe "Anlagen\"; Mono liefert den Pfad mit "/"
+        OpenFileDialog2.FileName = OpenFileDialog2.FileName.Replace("/"c, "\"c)
+    End Sub
+
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' Anlage in der EEP-Anlage ausrichten: das End-Gleis kommt an die neue Position
         Dim Endgleis As Short
@@ -212,7 +217,6 @@ Partial Public Class Form12_Automatic
             If Koinf_Ind(i) > 0 Then KzFensterAnmKont = True
         Next
         If KzFensterAnmKont Then InfoZuDenAnmeldeKontaktenToolStripMenuItem.ForeColor = Color.Black
-        MessageBox.Show("Die automatisierte EEP-Anlage wurde geschrieben: " & System.IO.Path.GetFileNameWithoutExtension(DSN) & "_Neu" & System.IO.Path.GetExtension(DSN), "Hinweis", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
     End Sub
 
     Private Sub KontakteErmittelnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KontakteErmittelnToolStripMenuItem.Click

@@ -29,14 +29,17 @@ Public Class AutomatikTests
 
     <Fact>
     Public Sub Automatisieren_schreibt_Kontakte_Signale_und_Schaltautos()
+        ' Ausrichtung einer vorher geladenen Anlage: das Laden verwirft sie
+        Form12_Automatic.Plx_NeuePos_X = 50
+        Form12_Automatic.Plx_NeuePos_Y = 30
         Dim NeuDatei = Vorbereiten()
         Assert.Equal("Beispiel", F.TextBox1.Text)
         File.Delete(NeuDatei)
         Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
-        Dim Ergebnis = Programm.Meldungen.ToList()
-        Assert.Contains("Beispiel_Neu.anl3", Ergebnis.Last())
+        Assert.Empty(Programm.Meldungen)
         Dim Doc As New XmlDocument
         Doc.Load(NeuDatei)
+        Assert.Equal("10000", Doc.SelectSingleNode("//Gleis[@GleisID='1']/Vektor/@x").Value)
         ' Weichen-Gleis 3: zwei Weichenkontakte auf Gleis 2 verweisen auf sein neues Kontakt-Ziel
         Dim Ziel = Doc.SelectSingleNode("//Gleis[@GleisID='3']/KontaktZiel").InnerText
         Assert.Equal(2, Doc.SelectNodes("//Gleis[@GleisID='2']/Kontakt[@KontaktZiel='" & Ziel & "']").Count)

@@ -13,7 +13,7 @@ Public Class HauptfensterTests
         Programm.Ausfuehren(Sub() Programm.Klick(Programm.Hauptfenster, "HandbuchToolStripMenuItem_Click"))
         Dim Reader = PlanEx_Main.Pfad_PDF
         Assert.EndsWith("stubs/bin/pdf-reader", Reader)
-        Assert.Contains("pdf-reader " & PlanEx_Main.Pfad_PlanEx & "PlanExKuAnGes.pdf", Protokoll())
+        Assert.Contains("pdf-reader " & (PlanEx_Main.Pfad_PlanEx & "PlanExKuAnGes.pdf").Replace("\", "/"), Protokoll())
 
         Programm.Meldungen.Clear()
         PlanEx_Main.Pfad_PDF = ""
