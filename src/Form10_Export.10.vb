@@ -24,6 +24,7 @@ Partial Public Class Form10_Export
 		FBIN = PlanEx_Main.Pfad_EEP & "Blocks\Track_objects_Street\" & PlanEx_Main.GlAnl_Name
 		System.IO.Directory.CreateDirectory(FBIN)
 		BlockBinary = New FileStream(FBIN & "\" & SteuBlock_Name & LfdBlockNr & ".bl7", FileMode.Create)
+		Try
 		BWriter = New BinaryWriter(BlockBinary)
 
 		' Expects yh >= yl and xh >= xl. Example: 3 rows and 4 columns give height -(400 +
@@ -100,7 +101,9 @@ Partial Public Class Form10_Export
 		TextBox7.Text = ""
 		GroupBox9.Refresh()
 		BlockBinary.Flush()
+		Finally
 		BlockBinary.Close()
+		End Try
 	End Sub
 
 	Private Sub P55_GleisParameter(ByRef BlockBinary As FileStream, ByRef SteuBlock_Typ As Char, ByRef SteuBlock_Name As String, ByRef Adr_Breite_imSymbol As Single, ByRef Adr_Hoehe As Integer, ByRef LfdIdNr As Integer, ByRef s As Byte, ByRef r As Byte, ByRef x As Byte, ByRef y As Byte, ByRef xl As Byte, ByRef xh As Byte, ByRef yl As Byte, ByRef yh As Byte) 'Schreiben der Track Parameter in die Datei !
