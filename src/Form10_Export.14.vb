@@ -44,6 +44,7 @@ Partial Public Class Form10_Export
             For Pos = 145 To Len(Zeile)
                 Mid(Zeile, Pos, 1) = " "
             Next
+            Zeile = RTrim(Zeile)
             ' Filter and Route are optional and are appended only when they are non-empty.
             If PlanEx_Main.Tak_Filter(Nr) <> "" Then Zeile = RTrim(Zeile) & ",Filter=" & PlanEx_Main.Tak_Filter(Nr)
             If PlanEx_Main.Tak_Route(Nr) <> "" Then Zeile = RTrim(Zeile) & ",Route=" & PlanEx_Main.Tak_Route(Nr)
