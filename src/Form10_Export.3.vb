@@ -96,6 +96,7 @@ Partial Public Class Form10_Export
         Next
         PictureBox1.Refresh()
 
+        g.Dispose()
         g = Graphics.FromImage(PictureBox2.Image)
 
         Gr_dat_cnt = 0
@@ -107,6 +108,7 @@ Partial Public Class Form10_Export
             Next
         Next
         PictureBox2.Refresh()
+        g.Dispose()
 
     End Sub
 
@@ -147,6 +149,8 @@ Partial Public Class Form10_Export
             Next
         Next
         PictureBox1.Refresh()
+        gt.Dispose()
+        g.Dispose()
 
     End Sub
 
@@ -164,7 +168,6 @@ Partial Public Class Form10_Export
         ' The third character of "_W " is overwritten, so the file read is Blockparm_WS.txt.
         Mid(Dateizusatz, 3, 1) = "S"
         filename = Pfad_PlanEx + "Einstellungen\Blockparm" + Dateizusatz + ".txt"
-        SR = System.IO.File.OpenText(filename)
 
         SR = System.IO.File.OpenText(filename)
         Do While SR.Peek() > -1
