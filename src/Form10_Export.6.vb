@@ -323,17 +323,29 @@ Partial Public Class Form10_Export
         If x > 30 Then
             SAutoAbloes_SKR = True
 
-            Log_SKR_SigSteu1_X = 6
-            Log_SKR_SigSteu1_Y = y
+            If KzPrio = False Then
+                Log_SKR_SigSteu1_X = 6
+                Log_SKR_SigSteu1_Y = y
 
-            Log_SKR_SigSteu2_X = 12
-            Log_SKR_SigSteu2_Y = y
+                Log_SKR_SigSteu2_X = 12
+                Log_SKR_SigSteu2_Y = y
+            Else
+                Log_SKR_SigSteu1_X = 8
+                Log_SKR_SigSteu1_Y = y
+
+                Log_SKR_SigSteu2_X = 14
+                Log_SKR_SigSteu2_Y = y
+            End If
 
             'automatisches Abfahren, nachdem Schleife frei:
             Log_SKR_SigSteu3_X = x - 1
             Log_SKR_SigSteu3_Y = y
 
-            PlanEx_Main.Log_SKR_SchaAut2_X = 7
+            If KzPrio = False Then
+                PlanEx_Main.Log_SKR_SchaAut2_X = 7
+            Else
+                PlanEx_Main.Log_SKR_SchaAut2_X = 9
+            End If
             PlanEx_Main.Log_SKR_SchaAut2_Y = y
         Else
             SAutoAbloes_SKR = False
