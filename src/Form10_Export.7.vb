@@ -166,7 +166,7 @@ Partial Public Class Form10_Export
 
                     ' The last conflict before the 999 terminator gets the closing condition;
                     ' earlier ones get the chained condition.
-                    If (Sp = 25) Or (PlanEx_Main.DiPla_WeiStraKonflikte(Index_1, 0, Sp + 1) = 999) Then
+                    If (Sp = 25) OrElse (PlanEx_Main.DiPla_WeiStraKonflikte(Index_1, 0, Sp + 1) = 999) Then
                         P3203_LetzteBedingung_BeiAlternatZiel(SpeicherKopfX, SpeicherKopfY)
                     Else
                         P3202_Bedingung_BeiAlternatZiel(SpeicherKopfX, SpeicherKopfY)
@@ -193,8 +193,8 @@ Partial Public Class Form10_Export
             '        Im Falle von Alternativ-Zielen
             SpeicherKopfY = PlanEx_Main.SteuStr_MainY_Low
             ' Alternative columns are three wide; end and standard columns are two wide.
+            If SpeicherKopfX + 3 > 253 Then GoTo 888
             SpeicherKopfX = SpeicherKopfX + 3
-            If SpeicherKopfX > 253 Then GoTo 888
             '        Kopf, allgemeine wenn mehrere Ziele
             If AnzZieleProDie < 2 Then
                 ' With one target there are no follow columns, and the end column handles index 1.
@@ -245,7 +245,7 @@ Loop_AnzZi:
 
                         If PlanEx_Main.DiPla_WeiStraKonflikte(Index_1, IndizeAnr, Sp) = 999 Then Exit For
 
-                        If (Sp = 25) Or (PlanEx_Main.DiPla_WeiStraKonflikte(Index_1, IndizeAnr, Sp + 1) = 999) Then
+                        If (Sp = 25) OrElse (PlanEx_Main.DiPla_WeiStraKonflikte(Index_1, IndizeAnr, Sp + 1) = 999) Then
                             P3203_LetzteBedingung_BeiAlternatZiel(SpeicherKopfX, SpeicherKopfY)
                         Else
                             P3202_Bedingung_BeiAlternatZiel(SpeicherKopfX, SpeicherKopfY)
