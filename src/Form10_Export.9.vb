@@ -66,6 +66,8 @@ Partial Public Class Form10_Export
             XPos_P = BuchstTrenner * 12
             YPos_P = x_vl * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Buchst.Dispose()
+            Zahl.Dispose()
 
             BuchstTrenner += 3
 
@@ -93,6 +95,8 @@ Partial Public Class Form10_Export
                 XPos_P = BuchstTrenner * 12
                 YPos_P = x_vl * 12
                 ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+                Buchst.Dispose()
+                Zahl.Dispose()
 
                 BuchstTrenner += 2
 
@@ -125,6 +129,8 @@ Partial Public Class Form10_Export
             XPos_P = BuchstTrenner * 12
             YPos_P = x_vl * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Buchst.Dispose()
+            Zahl.Dispose()
 
             BuchstTrenner += 1
 
@@ -145,6 +151,8 @@ Partial Public Class Form10_Export
             XPos_P = BuchstTrenner * 12
             YPos_P = x_vl * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Buchst.Dispose()
+            Zahl.Dispose()
 
             BuchstTrenner += 1
 
@@ -172,6 +180,7 @@ nx01_kzStrNum:
             XPos_P = BuchstTrenner * 12
             YPos_P = YPos_B * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Zahl.Dispose()
 
 
             If PlanEx_Main.DiPla_ZweitWeg(Bx) Then
@@ -212,6 +221,7 @@ nx01_kzStrNum:
             XPos_P = BuchstTrenner * 12
             YPos_P = YPos_B * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Zahl.Dispose()
 
         Next BuchstTrenner
 
@@ -228,8 +238,14 @@ nx01_kzStrNum:
             XPos_P = BuchstTrenner * 12
             YPos_P = YPos_B * 12
             ETZGrafik.DrawImage(Zahl, XPos_P, YPos_P)
+            Zahl.Dispose()
 
         Next YPos_B
+
+        RoBlock.Dispose()
+        BlBlock.Dispose()
+        GnBlock.Dispose()
+        ETZGrafik.Dispose()
 
     End Sub
 
@@ -296,6 +312,7 @@ nx01_kzStrNum:
         Graf.DrawImage(ZiffernBlock, YStartBlock + (ZiffBreite * 2) + (SteuBlockX * 2), 0, New Rectangle(DritteZiffer * (ZiffBreite + 1), 0, ZiffBreite + 1, TeilKoor), GraphicsUnit.Pixel)
 
 nx02_ZiffZehner:
+        Graf.Dispose()
 
         ' After this pass the symbol holds only pure red, blue, green and white. Every other
         ' pixel, including any blended edge from DrawImage, becomes white. The first three Ifs
