@@ -45,6 +45,7 @@ Partial Public Class Form12_Automatic
         ' External DTDs and entities are not resolved.
         Xr.XmlResolver = Nothing
         Dim XWr As New XmlTextWriter(Pfad_PlanEx & "TempFile\PlxTemp1.Xml", XMLCodeAuswahl)
+        Try
 
         KzLeerElement = Xr.IsEmptyElement
         AnzReads = 0
@@ -84,6 +85,9 @@ Partial Public Class Form12_Automatic
 
                                     Case XmlNodeType.Element
                                         XWr.WriteStartElement(Xml_Name(Tabellenindex))
+                                        If Xml_NodeType(Tabellenindex + 1) <> XmlNodeType.Attribute And Xml_KzLeer(Tabellenindex) = True Then
+                                            XWr.WriteEndElement()
+                                        End If
 
                                     Case XmlNodeType.Attribute
                                         XWr.WriteAttributeString(Xml_Name(Tabellenindex), Xml_Value(Tabellenindex))
@@ -192,8 +196,10 @@ Partial Public Class Form12_Automatic
             End Select
         End While
 
-        Xr.Close()
-        XWr.Close()
+        Finally
+            Xr.Close()
+            XWr.Close()
+        End Try
 
     End Sub
     Private Sub P13_NaechsterTabellenPlatz(ByRef x As Long, ByRef d As Long)
@@ -321,6 +327,7 @@ Partial Public Class Form12_Automatic
 
         Dim Xr As New XmlTextReader(NeuDateiName)
         Xr.XmlResolver = Nothing
+        Try
 
         While Xr.Read
             Select Case Xr.NodeType
@@ -342,7 +349,9 @@ Partial Public Class Form12_Automatic
 
             End Select
         End While
-        Xr.Close()
+        Finally
+            Xr.Close()
+        End Try
 
         KzReferenz = 0
         KzFehler = False
