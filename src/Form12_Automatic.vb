@@ -293,9 +293,9 @@ MarkeZuegeOk:
             ' Needs at least ten columns; the sub-items below must stay in column order.
             .Columns(8).TextAlign = HorizontalAlignment.Left
             .Columns(9).TextAlign = HorizontalAlignment.Left
-            ' The start letter comes from DiPla_StartGleis(d), so it appears on every row of a
-            ' plan line.
-            LVItem.SubItems.Add(Chr(DiPla_StartGleis(d) + 65))
+            ' The start letter comes from SpalteStart, so follow-up rows of a plan line can leave
+            ' it blank.
+            LVItem.SubItems.Add(SpalteStart)
             LVItem.SubItems.Add(SpalteZiele)
             LVItem.SubItems.Add(SpalteWeg)
             LVItem.SubItems.Add(SpalteZuege)
