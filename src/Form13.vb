@@ -34,8 +34,9 @@ Public Class Form13
             Exit Sub
         End If
 
-        Dim Wechsel As Form14 = New Form14
-        Wechsel.ShowDialog()
+        Using Wechsel As Form14 = New Form14
+            Wechsel.ShowDialog()
+        End Using
     End Sub
 
     Private Sub P01_AnzeigenVorbereiten()
