@@ -113,7 +113,8 @@ Public Class Form15
 
         ' Prioritätsanmeldung
         If Log_SKS_WchNrPrio_X <> 0 Then
-            SpObjekt = "K Prio.Kont.Adr. Nr. " + Kk.ToString
+            Kk1 += 1
+            SpObjekt = "K Prio.Kont.Adr. Nr. " + Kk1.ToString
             SpKoordi = Log_SKS_StrNrKontPrio_X.ToString + "," + Log_SKS_StrNrKontPrio_Y.ToString
             SpFahrt = "---"
             SpAbzweig = "---"
@@ -125,6 +126,7 @@ Public Class Form15
         Kk = 0
         Do
             If Log_SKS_WchNrZiel_X(Kk) <> 255 Then
+                Kk1 += 1
                 SpObjekt = "K Ziel " + Chr(Kk + 65) + ", Kont.Adr. Nr. " + Kk1.ToString
                 SpKoordi = Log_SKS_StrNrKontZiel_X(Kk).ToString + "," + Log_SKS_StrNrKontZiel_Y(Kk).ToString
                 SpFahrt = "---"
@@ -137,6 +139,7 @@ Public Class Form15
 
         ' ZielKonfliktanmeldung
         For Kk = 1 To AnzZielKonflikte
+            Kk1 += 1
             SpObjekt = "K ZiKonfl." + Kk.ToString + ", Kont.Adr. Nr. " + Kk1.ToString
             SpKoordi = Log_SKS_StrNrKontZielKonflikt_X(Kk).ToString + "," + Log_SKS_StrNrKontZielKonflikt_Y(Kk).ToString
             SpFahrt = "---"
@@ -233,7 +236,8 @@ Public Class Form15
 
         ' Prioritätsanmeldungen
         If Log_SKR_WchNrPrio_X <> 0 Then
-            SpObjekt = "K Prio.Kont.Adr. Nr. " + Kk.ToString
+            Kk1 += 1
+            SpObjekt = "K Prio.Kont.Adr. Nr. " + Kk1.ToString
             SpKoordi = Log_SKR_StrNrKontPrio_X.ToString + "," + Log_SKR_StrNrKontPrio_Y.ToString
             SpFahrt = "---"
             SpAbzweig = "---"
@@ -244,6 +248,7 @@ Public Class Form15
         Kk = 0
         Do
             If Log_SKR_WchNrZiel_X(Kk) <> 255 Then
+                Kk1 += 1
                 SpObjekt = "K Ziel " + Chr(Kk + 65) + ", Kont.Adr. Nr. " + Kk1.ToString
                 SpKoordi = Log_SKR_StrNrKontZiel_X(Kk).ToString + "," + Log_SKR_StrNrKontZiel_Y(Kk).ToString
                 SpFahrt = "---"
@@ -256,6 +261,7 @@ Public Class Form15
 
         ' ZielKonfliktanmeldungen
         For Kk = 1 To AnzZielKonflikte
+            Kk1 += 1
             SpObjekt = "K ZiKonfl." + Kk.ToString + ", Kont.Adr. Nr. " + Kk1.ToString
             SpKoordi = Log_SKR_StrNrKontZielKonflikt_X(Kk).ToString + "," + Log_SKR_StrNrKontZielKonflikt_Y(Kk).ToString
             SpFahrt = "---"
@@ -267,7 +273,8 @@ Public Class Form15
     End Sub
     Private Sub P03_AnzeigeSKM()
         Dim SpObjekt, SpKoordi, SpFahrt, SpAbzweig As String
-        Dim DiAnw, DiAnwZiel, DiAnwZielKonflikt As Byte
+        Dim DiAnw As Integer
+        Dim DiAnwZiel, DiAnwZielKonflikt As Byte
         Dim z As Short = 1
         Call P11_AnzeigenVorbereiten()
 
