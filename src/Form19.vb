@@ -95,7 +95,12 @@ Public Class Form19
         Next F
         '' GoTo has no place in a program ;-)
         If RTrim(TextBox1.Text) <> "" Then
-            KeyId = Convert.ToInt16(Trim(TextBox1.Text))
+            If Not Int16.TryParse(Trim(TextBox1.Text), KeyId) Then
+                TextBox1.Text = ""
+                FNr = 1
+                P99_FehlerAnzeige(FNr)
+                GoTo l1
+            End If
         End If
         Exit Sub
 l1:
@@ -261,6 +266,7 @@ l1:
         Dim KaIndex As Byte
         'Prüfung, ob überhaupt ein Kontakt gesetzt is , dessen ID auf das Ziel verweist
         If KonTab_Index = 0 Then
+            P01_AnzeigenVorbereiten()
             FNr = 3
             P99_FehlerAnzeige(FNr)
             Exit Sub
