@@ -54,10 +54,14 @@ Public Class Form3_Main
         If PlanEx_Main.DezTrenn = "." Then
             MessageBox.Show("Für PlanEx muss (in dieser Version) das Dezimal-Trennzeichen in der Windows-Ländereinsteelung auf Komma (deutsch) statt auf Punkt (international) eingestellt sein!", "Hinweis", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Me.Close()
+            Exit Sub
         End If
         'Registry-Einträge abfragen
         P.P90_RegistryEintraege(Fehler, Me)
-        If Fehler = True Then Me.Close()
+        If Fehler = True Then
+            Me.Close()
+            Exit Sub
+        End If
         'Parameter einlesen
         P.P44_ParameterLesen(Me)
         'Lesen der Handbuchreader-Installation
@@ -159,6 +163,7 @@ Public Class Form3_Main
                         Exit Do
                     End If
                 Loop
+                Datei.Close()
                 jvar += 1
             End If
         Next
@@ -209,6 +214,11 @@ Public Class Form3_Main
                 Sig_jvar += 1
             End If
         Next
+        If Sig_jvar = 0 Then
+            MessageBox.Show("PlanEx findet in den EEP-Resourcen zwar den Ordner '...\Signale\SIGNALE'  darin aber keinerlei Signale! Bitte die EEP-Installation überprüfen! Ggf. in EEP ein Resourcen-Unpack durchführen!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Me.Close()
+            Exit Sub
+        End If
         ReDim Preserve PlanEx_Main.Signale(Sig_jvar - 1)
         PlanEx_Main.SignaleAnz = Sig_jvar - 1
         'Festlegung der SignalDefaultWerte, falls gar nicht bzw. mit einem falschen Signalnamen in die Parameter-Tabelle übertragen
