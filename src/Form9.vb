@@ -119,7 +119,7 @@ Public Class Form9
         ' Checking RadioButton1 re-ticks the direction-independence and short-train boxes, so
         ' after the reset those two groups count as "both".
         RadioButton1.Checked = True
-        If RichtUmkehr = True Then RadioButton4.Checked = True
+        If RadioButton3.Checked = True Then RichtUmkehr = True
         RadioButton6.Checked = True
 
         Me.Refresh()
@@ -736,7 +736,7 @@ Fertig:
     Private Sub TextBox1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox1.Validating
         Try
             s = Convert.ToInt16(TextBox1.Text)
-            If s > 3600 Then
+            If s < 0 Or s > 3600 Then
                 MessageBox.Show("Die Verzögerungszeit für die Anmeldung eines Zuges ist" + _
                     " auf 3600 Sekunden (1 Stunde) begrenzt!")
                 e.Cancel = True
@@ -762,6 +762,7 @@ Fertig:
             If Mid(Me.TextBox2.Text, x, 1) < "0" Or Mid(Me.TextBox2.Text, x, 1) > "9" Then
                 Beep()
                 Me.TextBox2.Text = ""
+                Me.Filter_LFdN = "   "
                 GoTo Exit_Validating
             End If
         Next
@@ -825,6 +826,7 @@ Exit_Validating:
             PlanEx_Main.DiPla_RoutenFilter(PlanEx_Main.DiPla_Index) = False
 
             TextBox2.Text = "" : TextBox2.Enabled = False
+            Filter_LFdN = "   "
             TextBox3.Text = "" : TextBox3.Enabled = True
             TextBox4.Text = "" : TextBox4.Enabled = False
             AuswahlButt = False
@@ -890,6 +892,7 @@ Exit_Validating:
 
             TextBox2.Text = "" : TextBox2.Enabled = False
             TextBox3.Text = "" : TextBox3.Enabled = False
+            Filter_LFdN = "   "
             TextBox4.Text = "" : TextBox4.Enabled = True
             AuswahlButt = False
             Me.Button4.ForeColor = Grau
