@@ -334,8 +334,8 @@ Tst_Wiederholung:
 
 Tst_Uebergang:
 
-		' Only later routes are compared here, so each pair is tested once from this side.
-		Xk = Alle_Wk2 + 1
+		' All other routes are compared here, since the test only looks outward from this route's transition point.
+		Xk = 0
 		Do
 
 			If DiPla_StartGleis(Xk) = 255 Then Exit Do
@@ -435,13 +435,18 @@ Str_Konflikt_Aufbau:
 					End If
 					Alle_Ziel = Alle_Start + Xym
 
-					' Here the row is the target index itself, with no row-0 rule for overflow
-					' routes.
+					' Routes with the overflow flag collect their keys in row 0, as in the first
+					' pass.
+					If DiPla_ZielGleisPlus(Alle_Wk2) Then
+						Alle_Pk1 = 0
+					Else
+						Alle_Pk1 = Alle_Gl1
+					End If
 					For Alle_Pk2 = 0 To 25
-						If DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Gl1, Alle_Pk2) = Alle_Ziel Then
+						If DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Pk1, Alle_Pk2) = Alle_Ziel Then
 							GoTo Str_Konflikt_Gegenweg
-						ElseIf DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Gl1, Alle_Pk2) = 999 Then
-							DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Gl1, Alle_Pk2) = Alle_Ziel
+						ElseIf DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Pk1, Alle_Pk2) = 999 Then
+							DiPla_WeiStraKonflikte(Alle_Wk2, Alle_Pk1, Alle_Pk2) = Alle_Ziel
 							GoTo Str_Konflikt_Gegenweg
 						End If
 					Next Alle_Pk2
@@ -457,11 +462,16 @@ Str_Konflikt_Gegenweg:
 					End If
 					Alle_Ziel = Alle_Start + Xym
 
+					If DiPla_ZielGleisPlus(Xk) Then
+						Alle_Pk1 = 0
+					Else
+						Alle_Pk1 = Yk
+					End If
 					For Alle_Pk2 = 0 To 25
-						If DiPla_WeiStraKonflikte(Xk, Yk, Alle_Pk2) = Alle_Ziel Then
+						If DiPla_WeiStraKonflikte(Xk, Alle_Pk1, Alle_Pk2) = Alle_Ziel Then
 							GoTo Naechster_Punkt
-						ElseIf DiPla_WeiStraKonflikte(Xk, Yk, Alle_Pk2) = 999 Then
-							DiPla_WeiStraKonflikte(Xk, Yk, Alle_Pk2) = Alle_Ziel
+						ElseIf DiPla_WeiStraKonflikte(Xk, Alle_Pk1, Alle_Pk2) = 999 Then
+							DiPla_WeiStraKonflikte(Xk, Alle_Pk1, Alle_Pk2) = Alle_Ziel
 							GoTo Naechster_Punkt
 						End If
 					Next Alle_Pk2
