@@ -26,6 +26,7 @@ Partial Public Class PlanEx_Main
     Mid$(Zuweis, 3, 1) = Parm
     PfadName = Pfad_PlanEx & "Einstellungen\" & "Blockparm" & Zuweis & ".txt"
     f = System.IO.File.OpenText(PfadName)
+    Try
     '
     While f.Peek <> -1                     'solange End-of-File nicht erreicht ist
       sBuffer = f.ReadLine()
@@ -56,10 +57,13 @@ Partial Public Class PlanEx_Main
     End While
     '
     ParmWinkel = GlAnl_Winkel
-    f.Close()
+    Finally
+      f.Close()
+    End Try
     '
     PfadName = Pfad_PlanEx & "Einstellungen\" & "Blockparm_WALL" & ".txt"
     f = System.IO.File.OpenText(PfadName)
+    Try
     '
     While f.Peek <> -1                     'solange End-of-File nicht erreicht ist
       sBuffer = f.ReadLine()
@@ -109,7 +113,9 @@ Partial Public Class PlanEx_Main
       End If
     End While
     '
-    f.Close()
+    Finally
+      f.Close()
+    End Try
     '
     '
   End Sub
