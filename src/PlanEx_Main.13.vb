@@ -130,6 +130,7 @@ Partial Public Class PlanEx_Main
                     'Mittleren Gleisstatus löschen!
                     If Mid(FeldSymbol, 1, 2) = "11" Then Mid(FeldSymbol, 3, 1) = "0"
                     '21.4.0   Potentielle Übergangstabellen aufbauen!
+                    UebergangsMoeglichkeit = 0
                     Select Case FeldSymbol
                         Case "010", "020", "023", "043", "050", "053", "062", _
                              "063", "072", "073", "080", "083", "090", "093", "100", _
@@ -492,11 +493,13 @@ Widerspruch_Zeilen:
         End If
         ' Pfad_EEP always ends with "\", so folder names can be appended directly.
         Pfad_EEP = CStr(Schluessel.GetValue("ResBase") & "\")
+        Schluessel.Close()
 
         'Versionsüberprüfung
         Schluessel = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey( _
         "Software\Software Untergrund\EEXP", False)
         SoftVersion = CDbl(Schluessel.GetValue("VERSION"))
+        Schluessel.Close()
         VersionText = SoftVersion.ToString("000000")
 
         ' Only these two VERSION values, formatted to six digits, are accepted. Any other value
