@@ -46,6 +46,8 @@ Partial Public Class PlanEx_Main
             ' here clears the path and shows the hint.
             Pfad_PDF = ""
             P92_TextHandbuchReaderFehlt()
+        Finally
+            If RegClassesRootacrobatreader IsNot Nothing Then RegClassesRootacrobatreader.Close()
         End Try
 
     End Sub
