@@ -95,7 +95,9 @@ Partial Public Class PlanEx_Main
 			' Copies only the one cell rectangle, in pixels, from the strip to the top left corner
 			' of the target slot. The target image keeps its own size.
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymMark12.bmp")
 
@@ -109,7 +111,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymBlock12.bmp")
 
@@ -121,7 +125,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFehler12.bmp")
 
@@ -133,7 +139,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymWarn12.bmp")
 
@@ -145,7 +153,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFahr12.bmp")
 
@@ -159,7 +169,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		'------------------------------------------
 		AkzZaehler = 1
@@ -180,7 +192,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymMark17.bmp")
 
@@ -192,7 +206,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymBlock17.bmp")
 
@@ -204,7 +220,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFehler17.bmp")
 
@@ -216,7 +234,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymWarn17.bmp")
 
@@ -228,7 +248,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFahr17.bmp")
 
@@ -240,7 +262,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		'---------------------------------------------
 		AkzZaehler = 2
@@ -260,7 +284,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymMark35.bmp")
 
@@ -272,7 +298,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymBlock35.bmp")
 
@@ -284,7 +312,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFehler35.bmp")
 
@@ -296,7 +326,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymWarn35.bmp")
 
@@ -308,7 +340,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFahr35.bmp")
 
@@ -320,7 +354,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		'-------------------------------------------------------------
 		AkzZaehler = 3
@@ -341,7 +377,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymMark51.bmp")
 
@@ -353,7 +391,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymBlock51.bmp")
 
@@ -365,7 +405,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFehler51.bmp")
 
@@ -377,7 +419,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymWarn51.bmp")
 
@@ -389,7 +433,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		MyBitmap = System.Drawing.Image.FromFile(Pfad_PlanEx & "Symbole\" & "SymFahr51.bmp")
 
@@ -401,7 +447,9 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 		Next AktStart_X
+		MyBitmap.Dispose()
 		' --------------------------------------------------------Kontaktsymbole 
 
 
@@ -468,8 +516,10 @@ Partial Public Class PlanEx_Main
 
 			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
+			TempGraphics.Dispose()
 
 		Next AktStart_X
+		MyBitmap.Dispose()
 
 		'Die Temporären Symbole laden
 		'für Drehsymbole
@@ -556,11 +606,13 @@ Partial Public Class PlanEx_Main
 				' P03_SymbolDrehen is called with scratch index 4.
 				TempGraphics = Graphics.FromImage(GlSym_Temp(4))
 				TempGraphics.DrawImage(DrSym_Bild(AktStart_X, AktGroesse), 0, 0)
+				TempGraphics.Dispose()
 				P03_SymbolDrehen(0, AktGroesse, 4)
 				' The scratch image is drawn back over the slot only after P03_SymbolDrehen
 				' returns, so the slot receives the result of that call.
 				MyGraphics = Graphics.FromImage(DrSym_Bild(AktStart_X, AktGroesse))
 				MyGraphics.DrawImage(GlSym_Temp(4), 0, 0)
+				MyGraphics.Dispose()
 			Next AktGroesse
 		Next AktStart_X
 
