@@ -105,6 +105,8 @@ Partial Public Class PlanEx_Main
                 Call P03_SymbolDrehen(P02_IstAusr, P02_SollAusr, zs)
                 BeImg = Drawing.Graphics.FromImage(GlSym_Bild(zs, System, 0))
                 BeImg.DrawImage(GlSym_Temp(zs), 0, 0)
+                Temp.Dispose()
+                BeImg.Dispose()
 
                 '2.2) Eigenes Gleis
                 Temp = Drawing.Graphics.FromImage(GlSym_Temp(zs))
@@ -112,6 +114,8 @@ Partial Public Class PlanEx_Main
                 Call P03_SymbolDrehen(P02_IstAusr, P02_SollAusr, zs)
                 BeImg = Drawing.Graphics.FromImage(GlSym_Bild(zs, System, 1))
                 BeImg.DrawImage(GlSym_Temp(zs), 0, 0)
+                Temp.Dispose()
+                BeImg.Dispose()
 
                 '2.3) Eigenes Gleis Koorodinaten
                 Temp = Drawing.Graphics.FromImage(GlSym_Temp(zs))
@@ -119,6 +123,8 @@ Partial Public Class PlanEx_Main
                 Call P03_SymbolDrehen(P02_IstAusr, P02_SollAusr, zs)
                 BeImg = Drawing.Graphics.FromImage(GlSym_Bild(zs, System, 2))
                 BeImg.DrawImage(GlSym_Temp(zs), 0, 0)
+                Temp.Dispose()
+                BeImg.Dispose()
 
                 '2.4) Markiere Quadrat
                 Temp = Drawing.Graphics.FromImage(GlSym_Temp(zs))
@@ -126,6 +132,8 @@ Partial Public Class PlanEx_Main
                 Call P03_SymbolDrehen(P02_IstAusr, P02_SollAusr, zs)
                 BeImg = Drawing.Graphics.FromImage(GlSym_Bild(zs, System, 3))
                 BeImg.DrawImage(GlSym_Temp(zs), 0, 0)
+                Temp.Dispose()
+                BeImg.Dispose()
 
                 '2.5) Markiere Quadrat für Kopieren
                 Temp = Drawing.Graphics.FromImage(GlSym_Temp(zs))
@@ -133,6 +141,8 @@ Partial Public Class PlanEx_Main
                 Call P03_SymbolDrehen(P02_IstAusr, P02_SollAusr, zs)
                 BeImg = Drawing.Graphics.FromImage(GlSym_Bild(zs, System, 4))
                 BeImg.DrawImage(GlSym_Temp(zs), 0, 0)
+                Temp.Dispose()
+                BeImg.Dispose()
             Next
         Next
 
@@ -258,9 +268,10 @@ Partial Public Class PlanEx_Main
             BeImg.DrawImage(GlSym_Bild(ZoomStufe, Symbol, 1), 0, 0)
             ' Every GlSym_Bild of symbols 0..11 is currently drawn in Symbol_Ausrichtung, so
             ' turning from there to the stored orientation gives the cell as it was saved.
-            If Ausrichtung <> Symbol_Ausrichtung Then
+            If Symbol < 12 And Ausrichtung <> Symbol_Ausrichtung Then
                 Call P03_SymbolDrehen(Symbol_Ausrichtung, Ausrichtung, ZoomStufe)
             End If
+            BeImg.Dispose()
             '//--- Umstellung auf das Feld, auf dem das Symbol 
             Posx += P05_x
             ' Posx and Posy are Bytes, so stepping below 0 or past 255 raises an
@@ -390,6 +401,7 @@ Partial Public Class PlanEx_Main
             '//--- Einfügen des Symbols an die richtige Stelle
             BeImg = Drawing.Graphics.FromImage(MyForm.PictureBox8.Image)
             BeImg.DrawImage(GlSym_Bild(ZoomStufe, Symbol_Auswahl, 1), ImgPosX, ImgPosY)
+            BeImg.Dispose()
             '//--- Eintragung in die Hauptfelder
             GlAnl_GleisSymbol(Posx, Posy) = Symbol_Auswahl
             GlAnl_Ausrichtung(Posx, Posy) = Symbol_Ausrichtung
@@ -435,14 +447,8 @@ Partial Public Class PlanEx_Main
         Else
             '//--- Ändern der Kennzeichnung
             GlAnl_Markiert(P08_Posx, P08_Posy) = P08_Funkt
-            '//--- Bei P08_Funkt 3 und 4 brauchen wir kein drehen.
-            If P08_Funkt = 3 Or P08_Funkt = 4 Then
-                ' For layers 3 and 4 the source image is treated as orientation 0, not
-                ' Symbol_Ausrichtung.
-                QuadDreh = 0
-            Else '//--- Ausrichtung des momentanen Quadrats
-                QuadDreh = Symbol_Ausrichtung
-            End If
+            '//--- Ausrichtung des momentanen Quadrats, auch bei P08_Funkt 3 und 4
+            QuadDreh = Symbol_Ausrichtung
             '//--- Ausrichtung des ungemalten Quadrats
             'Normaler Mark ist P08_Funkt=0, bei 2, wenn Gleis eingepasst werden muss und 3, wenn er von Bahnsteigen aufgefressen werden sollte.
             Gleis = GlAnl_GleisSymbol(P08_Posx, P08_Posy)
@@ -450,6 +456,7 @@ Partial Public Class PlanEx_Main
 
             '//--- Zeichnen des Symbols in einen Temporären Speicher
             Temp.DrawImage(GlSym_Bild(ZoomStufe, Gleis, P08_Funkt), 0, 0)
+            Temp.Dispose()
 
             '//--- Ausrichtung der neuen Aktuellen Ausrichtung anpassen.
             If GlAnl_GleisSymbol(P08_Posx, P08_Posy) < 12 And GlAnl_Ausrichtung(P08_Posx, P08_Posy) <> QuadDreh Then
@@ -469,6 +476,7 @@ Partial Public Class PlanEx_Main
         Else
             BeImg.DrawImage(GlSym_Temp(CInt(ZoomStufe)), ImgPosX, ImgPosY)
         End If
+        BeImg.Dispose()
 
         ' Set even when only a marking changed or the cell was empty.
         KzVeraendert = True
