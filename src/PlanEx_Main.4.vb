@@ -48,6 +48,7 @@ Partial Public Class PlanEx_Main
         ' The temp square is first filled from the stored bitmap for this symbol and zoom level.
         ' It must hold a picture before P03 rotates it.
         tmpGrafik1.DrawImage(GlSym_Bild(ZoomStufe, P16_Symbol, 1), 0, 0)
+        tmpGrafik1.Dispose()
 
         ' Symbol drehen, sofern noch erforderlich:
         If P16_SollAusr <> Symbol_Ausrichtung Then ' Drehung nötig
@@ -66,6 +67,7 @@ Partial Public Class PlanEx_Main
         ' Planquadrat mit gedrehtem Gleissymbol überzeichnen:
         P16_Grafik = System.Drawing.Graphics.FromImage(MyForm.PictureBox8.Image)
         P16_Grafik.DrawImage(GlSym_Temp(ZoomStufe), tmpPosX, tmpPosY)
+        P16_Grafik.Dispose()
 
     End Sub ' P16_DrehenPlanquadrat
 
@@ -111,6 +113,7 @@ Partial Public Class PlanEx_Main
         ' The blank base square is drawn first so the neighbour symbols drawn next end up on top
         ' of it.
         P17_Grafik.DrawImage(GlSym_Grund(ZoomStufe), P17_xLow, P17_yLow)
+        P17_Grafik.Dispose()
 
         ' anliegende Symbole auf dem Grundquadrat zeichnen:
         P09_KopierSymboleGrundst(MyForm)
@@ -221,10 +224,11 @@ Partial Public Class PlanEx_Main
         ' 0.
         For P18_XForLow = Glx_Low To Glx_High
             ' Bahnsteigelemente zählen
-            For P18_YForLow = Gly_Low To Gly_Low
+            For P18_YForLow = Gly_Low To Gly_High
                 ' einzelnes Quadrat:
                 If GlAnl_GleisSymbol(P18_XForLow, P18_YForLow) <> 255 And GlAnl_GleisSymbol(P18_XForLow, P18_YForLow) > 11 Then
                     P18_AnzBahnstX = P18_AnzBahnstX + 1
+                    Exit For
                 End If
             Next P18_YForLow
         Next P18_XForLow
@@ -454,7 +458,7 @@ Partial Public Class PlanEx_Main
         Form2.ComboBox1.Text = P22_Stil
 
         ' Eigenschaft übernehmen (Textbox3 (Gleisend-Höhe)
-        Form2.TextBox3.Text = Vor_GlHoehe / (100).ToString("###0,00")
+        Form2.TextBox3.Text = (Vor_GlHoehe / 100).ToString("###0.00")
 
         ' Eigenschaft übernehmen (Radiobutton2,1,3 (Winkel)
         Select Case Vor_Winkel
@@ -798,6 +802,7 @@ Partial Public Class PlanEx_Main
         ' ShowDialog blocks until Form2 closes. The lines below show the GlAnl_ values as they
         ' stand afterwards.
         Form2.ShowDialog()
+        Form2.Dispose()
 
         ' Edit aktualisieren (mit Vorgabewerten aus d. grafischen Planung im Grundst.Bereich):
         MyForm.TextBox1.Text = Format$(GlAnl_LaengeBahnst, "###0.000")
