@@ -70,13 +70,14 @@ Partial Public Class PlanEx_Main
                     MyForm.PictureBox8.Refresh()
 
                     MyForm6 = New Form6
-                    MyForm6.TextBox1.Text = Blockx_Low.ToString("###")
-                    MyForm6.TextBox2.Text = Blockx_High.ToString("###")
-                    MyForm6.TextBox3.Text = Blocky_Low.ToString("###")
-                    MyForm6.TextBox4.Text = Blocky_High.ToString("###")
-                    MyForm6.TextBox5.Text = BloZix.ToString("###")
-                    MyForm6.TextBox6.Text = BloZiy.ToString("###")
+                    MyForm6.TextBox1.Text = Blockx_Low.ToString("##0")
+                    MyForm6.TextBox2.Text = Blockx_High.ToString("##0")
+                    MyForm6.TextBox3.Text = Blocky_Low.ToString("##0")
+                    MyForm6.TextBox4.Text = Blocky_High.ToString("##0")
+                    MyForm6.TextBox5.Text = BloZix.ToString("##0")
+                    MyForm6.TextBox6.Text = BloZiy.ToString("##0")
                     MyForm6.ShowDialog()
+                    MyForm6.Dispose()
 
                     ' Marks are cleared while the block addresses still point at the source. They
                     ' are redirected to the target further down.
@@ -121,6 +122,7 @@ Partial Public Class PlanEx_Main
                             Gly = Posy * GrPlanQua
                             Blo_Grafiksegment = Graphics.FromImage(MyForm.PictureBox8.Image)
                             Blo_Grafiksegment.DrawImage(GlSym_Grund(ZoomStufe), Glx, Gly)
+                            Blo_Grafiksegment.Dispose()
                         End If
                     Next
 
@@ -130,6 +132,7 @@ Partial Public Class PlanEx_Main
                             GlAusrichtung = GlTab_Ausrichtung(GlRecord)
                             Dim g As Graphics = Graphics.FromImage(GlSym_Temp(ZoomStufe))
                             g.DrawImage(GlSym_Bild(ZoomStufe, GlSymTyp, 0), 0, 0)
+                            g.Dispose()
                             ' GlSym_Temp holds the unturned symbol. It is only turned when the
                             ' stored orientation differs from Symbol_Ausrichtung.
                             If GlAusrichtung <> Symbol_Ausrichtung Then
@@ -148,20 +151,22 @@ Partial Public Class PlanEx_Main
                             Gly = Posy * GrPlanQua
                             Blo_Grafiksegment = Graphics.FromImage(MyForm.PictureBox8.Image)
                             Blo_Grafiksegment.DrawImage(GlSym_Temp(ZoomStufe), Glx, Gly)
+                            Blo_Grafiksegment.Dispose()
                             GlAnl_GleisSymbol(Posx, Posy) = GlSymTyp
                             GlAnl_Ausrichtung(Posx, Posy) = GlAusrichtung
                             P19_EditStatistik(MyForm, GlAnl_GleisSymbol(Posx, Posy))
 
                             ' Values above 4 keep the source. The symbol is written back at its
                             ' original cell and its count is added, since it is now an extra
-                            ' track.
-                            If Block_Funkt > 4 Then
+                            ' track. A cell already taken by a placed target is left as it is.
+                            If Block_Funkt > 4 AndAlso GlAnl_GleisSymbol(GlTab_X(GlRecord), GlTab_Y(GlRecord)) = 255 Then
                                 Posx = GlTab_X(GlRecord)
                                 Posy = GlTab_Y(GlRecord)
                                 Glx = Posx * GrPlanQua
                                 Gly = Posy * GrPlanQua
                                 Blo_Grafiksegment = Graphics.FromImage(MyForm.PictureBox8.Image)
                                 Blo_Grafiksegment.DrawImage(GlSym_Temp(ZoomStufe), Glx, Gly)
+                                Blo_Grafiksegment.Dispose()
                                 GlAnl_GleisSymbol(Posx, Posy) = GlSymTyp
                                 GlAnl_Ausrichtung(Posx, Posy) = GlAusrichtung
                                 GlAnl_AnzGleiseAkt = GlAnl_AnzGleiseAkt + GlSym_AnzGlTyp(GlSymTyp)
@@ -236,8 +241,10 @@ P30_Block_M1:
                 P03_SymbolDrehen(Symbol_Ausrichtung, GlAusrichtung, ZoomStufe)
             End If
         End If
+        g.Dispose()
         GrafiksegmentSymMk = Graphics.FromImage(MyForm.PictureBox8.Image)
         GrafiksegmentSymMk.DrawImage(GlSym_Temp(ZoomStufe), Glx, Gly)
+        GrafiksegmentSymMk.Dispose()
 
     End Sub
 
@@ -337,6 +344,7 @@ P30_Block_M1:
                 GlSymTyp = GlTab_Symbol(GlRecord)
                 Dim g As Graphics = Graphics.FromImage(GlSym_Temp(ZoomStufe))
                 g.DrawImage(GlSym_Bild(ZoomStufe, GlSymTyp, 1), 0, 0)
+                g.Dispose()
                 Select Case GlTab_Ausrichtung(GlRecord)
                     Case 0
                         Aus = 1
@@ -354,6 +362,7 @@ P30_Block_M1:
                 Gly = Posy * GrPlanQua
                 BloSymGleis = Graphics.FromImage(MyForm.PictureBox8.Image)
                 BloSymGleis.DrawImage(GlSym_Temp(ZoomStufe), Glx, Gly)
+                BloSymGleis.Dispose()
                 GlAnl_GleisSymbol(Posx, Posy) = GlSymTyp
                 GlAnl_Ausrichtung(Posx, Posy) = Aus
             End If
@@ -380,6 +389,7 @@ P30_Block_M1:
                 GlSymTyp = GlTab_Symbol(GlRecord)
                 Dim g As Graphics = Graphics.FromImage(GlSym_Temp(ZoomStufe))
                 g.DrawImage(GlSym_Bild(ZoomStufe, GlSymTyp, 1), 0, 0)
+                g.Dispose()
                 Select Case GlTab_Ausrichtung(GlRecord)
                     Case 0
                         Aus = 2
@@ -397,6 +407,7 @@ P30_Block_M1:
                 Gly = Posy * GrPlanQua
                 BloSymGleis = Graphics.FromImage(MyForm.PictureBox8.Image)
                 BloSymGleis.DrawImage(GlSym_Temp(ZoomStufe), Glx, Gly)
+                BloSymGleis.Dispose()
                 GlAnl_GleisSymbol(Posx, Posy) = GlSymTyp
                 GlAnl_Ausrichtung(Posx, Posy) = Aus
             End If
@@ -631,8 +642,8 @@ P30_Block_M1:
                     ' After Exit For, ZB stands on the ";", so ZC is the first character of the
                     ' next part. Without a ";", the later loops start past the end and do not run.
                     ZC = ZB + 1
-                    ' Implicit conversion of the digit text to Byte.
-                    WRot = ZE
+                    ' Conversion of the digit text to Byte; blank text gives 0.
+                    WRot = CByte(Val(ZE))
                     ZE = "      "
 
                     ZD = 1
@@ -646,7 +657,7 @@ P30_Block_M1:
                         End If
                     Next
                     ZC = ZB + 1
-                    WGreen = ZE
+                    WGreen = CByte(Val(ZE))
 
                     ZE = "      "
 
@@ -659,7 +670,7 @@ P30_Block_M1:
                         End If
                     Next
                     ZC = ZB + 1
-                    WBlue = ZE
+                    WBlue = CByte(Val(ZE))
             End Select
             GrundFarbe = System.Drawing.Color.FromArgb(WAlpha, WRot, WGreen, WBlue)
         End If
