@@ -18,19 +18,23 @@ Partial Public Class PlanEx_Main
 		
 		'Grundfarbe aller vier Symbole ändern
 		Dim MyBitMap As System.Drawing.Graphics
+		Dim MyBrush As New SolidBrush(GrundFarbe)
 		' The rectangle sizes 12, 17, 35 and 51 match the four symbol images in GlSym_Grund in
 		' this order.
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(0))
-		MyBitMap.FillRectangle(New SolidBrush(GrundFarbe), New Rectangle(0, 0, 12, 12))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 0, 12, 12))
 		
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(1))
-		MyBitMap.FillRectangle(New SolidBrush(GrundFarbe), New Rectangle(0, 0, 17, 17))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 0, 17, 17))
 		
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(2))
-		MyBitMap.FillRectangle(New SolidBrush(GrundFarbe), New Rectangle(0, 0, 35, 35))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 0, 35, 35))
 		
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(3))
-		MyBitMap.FillRectangle(New SolidBrush(GrundFarbe), New Rectangle(0, 0, 51, 51))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 0, 51, 51))
 		
 		'jetzt ggf noch den Raster konstant halten
 		If KonstRaster = True Then
@@ -49,38 +53,45 @@ Partial Public Class PlanEx_Main
 		
 		'Symbolbereich Grund-Element 0
 		'Vom Raster überspringen und neu einfärben
+		MyBrush.Color = RasterFarbe
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(0))
 		
 		' The grid is redrawn only at the bottom row and the right column. This must follow the
 		' background fill above, or the fill would paint over it.
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(0, 11, 2, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(10, 11, 2, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(11, 0, 1, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(11, 10, 1, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 11, 2, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(10, 11, 2, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(11, 0, 1, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(11, 10, 1, 1))
 		
 		'Symbolbereich Grund-Element 1
 		'Vom Raster überspringen und neu einfärben
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(0, 16, 2, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(15, 16, 2, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(16, 0, 1, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(16, 15, 1, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 16, 2, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(15, 16, 2, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(16, 0, 1, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(16, 15, 1, 1))
 		
 		'Symbolbereich Grund-Element 2
 		'Vom Raster überspringen und neu einfärben
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(2))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(0, 34, 4, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(31, 34, 4, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(34, 0, 1, 4))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(34, 31, 1, 4))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 34, 4, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(31, 34, 4, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(34, 0, 1, 4))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(34, 31, 1, 4))
 		
 		'Symbolbereich Grund-Element 3
 		'Vom Raster überspringen und neu einfärben
+		MyBitMap.Dispose()
 		MyBitMap = System.Drawing.Graphics.FromImage(GlSym_Grund(3))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(0, 50, 8, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(43, 50, 8, 1))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(50, 0, 1, 8))
-		MyBitMap.FillRectangle(New SolidBrush(RasterFarbe), New Rectangle(50, 43, 1, 8))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(0, 50, 8, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(43, 50, 8, 1))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(50, 0, 1, 8))
+		MyBitMap.FillRectangle(MyBrush, New Rectangle(50, 43, 1, 8))
+		MyBitMap.Dispose()
+		MyBrush.Dispose()
 		
 	End Sub
 	
@@ -113,6 +124,7 @@ Partial Public Class PlanEx_Main
 		
 		' File.OpenText throws if the settings file is missing.
 		MyStreamReader = File.OpenText(FileNameParam)
+		Try
 		
 		Do While MyStreamReader.Peek() > -1
 			ParmSatz = MyStreamReader.ReadLine()
@@ -203,7 +215,9 @@ Partial Public Class PlanEx_Main
 			End Select
 		Loop 
 		
-		MyStreamReader.Close()
+		Finally
+			MyStreamReader.Close()
+		End Try
 	End Sub
 	
 	'Subprocedure Parameter Separieren in Param und Inhalt
