@@ -184,7 +184,7 @@ Partial Public Class PlanEx_Main
                     '**************************************
                     '* nordöstlich ausgerichtete Gleis-Kurve *
                     '**************************************
-                    If i < 101 And j < 101 Then
+                    If i < 100 And j < 100 Then
                         ' A curve in orientation 1 or 2 counts as an east end only if (x+1, y+1)
                         ' is empty.
                         If GlAnl_Ausrichtung(i, j) = 1 Or GlAnl_Ausrichtung(i, j) = 2 Then
@@ -198,7 +198,7 @@ Partial Public Class PlanEx_Main
                     '**************************************
                     '* südöstlich ausgerichtete Gleis-Kurve  *
                     '**************************************
-                    If i < 101 And j > 0 Then
+                    If i < 100 And j > 0 Then
                         ' A curve in orientation 0 or 3 counts as an east end only if (x+1, y-1)
                         ' is empty.
                         If GlAnl_Ausrichtung(i, j) = 0 Or GlAnl_Ausrichtung(i, j) = 3 Then
@@ -257,30 +257,30 @@ Partial Public Class PlanEx_Main
                         FehlerNr(LF_FehlerIdx) = 2
                         LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseWest(j)
                         LF_FehlerY(LF_FehlerIdx) = j
-                        LF_FehlerIdx = LF_FehlerIdx + 1
+                        If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                         KzSaveStop = True
                     End If
 
                 ElseIf GlAnl_Ausrichtung(GlAnl_EndGleiseWest(j), j) = 0 Or GlAnl_Ausrichtung(GlAnl_EndGleiseWest(j), j) = 3 Then
 
                     ' A curve end in orientation 0 or 3 must continue at (x+1, y-1).
-                    If GlAnl_GleisSymbol(GlAnl_EndGleiseWest(j) + 1, j - 1) = 255 Then
+                    If j > 0 AndAlso GlAnl_GleisSymbol(GlAnl_EndGleiseWest(j) + 1, j - 1) = 255 Then
                         GlAnl_FehlerNr(GlAnl_EndGleiseWest(j), j) = 2
                         FehlerNr(LF_FehlerIdx) = 2
                         LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseWest(j)
                         LF_FehlerY(LF_FehlerIdx) = j
-                        LF_FehlerIdx = LF_FehlerIdx + 1
+                        If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                         KzSaveStop = True
                     End If
                 Else
 
                     ' A curve end in any other orientation must continue at (x+1, y+1).
-                    If GlAnl_GleisSymbol(GlAnl_EndGleiseWest(j) + 1, j + 1) = 255 Then
+                    If j < 100 AndAlso GlAnl_GleisSymbol(GlAnl_EndGleiseWest(j) + 1, j + 1) = 255 Then
                         GlAnl_FehlerNr(GlAnl_EndGleiseWest(j), j) = 2
                         FehlerNr(LF_FehlerIdx) = 2
                         LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseWest(j)
                         LF_FehlerY(LF_FehlerIdx) = j
-                        LF_FehlerIdx = LF_FehlerIdx + 1
+                        If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                         KzSaveStop = True
                     End If
                 End If
@@ -306,29 +306,29 @@ Partial Public Class PlanEx_Main
                             FehlerNr(LF_FehlerIdx) = 3
                             LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseOst(j)
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     ElseIf GlAnl_Ausrichtung(GlAnl_EndGleiseOst(j), j) = 0 Or GlAnl_Ausrichtung(GlAnl_EndGleiseOst(j), j) = 3 Then
 
                         ' A curve end in orientation 0 or 3 must continue at (x-1, y+1).
-                        If GlAnl_GleisSymbol(GlAnl_EndGleiseOst(j) - 1, j + 1) = 255 Then
-                            GlAnl_FehlerNr(GlAnl_EndGleiseOst(j), j) = 2
+                        If j < 100 AndAlso GlAnl_GleisSymbol(GlAnl_EndGleiseOst(j) - 1, j + 1) = 255 Then
+                            GlAnl_FehlerNr(GlAnl_EndGleiseOst(j), j) = 3
                             FehlerNr(LF_FehlerIdx) = 3
                             LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseOst(j)
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     Else
 
                         ' A curve end in any other orientation must continue at (x-1, y-1).
-                        If GlAnl_GleisSymbol(GlAnl_EndGleiseOst(j) - 1, j - 1) = 255 Then
-                            GlAnl_FehlerNr(GlAnl_EndGleiseOst(j), j) = 2
+                        If j > 0 AndAlso GlAnl_GleisSymbol(GlAnl_EndGleiseOst(j) - 1, j - 1) = 255 Then
+                            GlAnl_FehlerNr(GlAnl_EndGleiseOst(j), j) = 3
                             FehlerNr(LF_FehlerIdx) = 3
                             LF_FehlerX(LF_FehlerIdx) = GlAnl_EndGleiseOst(j)
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     End If
@@ -360,7 +360,7 @@ Partial Public Class PlanEx_Main
                             FehlerNr(LF_FehlerIdx) = 1
                             LF_FehlerX(LF_FehlerIdx) = i
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     End If
@@ -372,7 +372,7 @@ Partial Public Class PlanEx_Main
                             FehlerNr(LF_FehlerIdx) = 1
                             LF_FehlerX(LF_FehlerIdx) = i
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     End If
@@ -394,7 +394,7 @@ Partial Public Class PlanEx_Main
                     FehlerNr(LF_FehlerIdx) = 4
                     LF_FehlerX(LF_FehlerIdx) = i
                     LF_FehlerY(LF_FehlerIdx) = 0
-                    LF_FehlerIdx = LF_FehlerIdx + 1
+                    If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                     KzSaveStop = True
                 End If
             End If
@@ -414,7 +414,7 @@ Partial Public Class PlanEx_Main
                     FehlerNr(LF_FehlerIdx) = 5
                     LF_FehlerX(LF_FehlerIdx) = i
                     LF_FehlerY(LF_FehlerIdx) = 100
-                    LF_FehlerIdx = LF_FehlerIdx + 1
+                    If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                     KzSaveStop = True
                 End If
             End If
@@ -435,7 +435,7 @@ Partial Public Class PlanEx_Main
                     FehlerNr(LF_FehlerIdx) = 6
                     LF_FehlerX(LF_FehlerIdx) = 0
                     LF_FehlerY(LF_FehlerIdx) = j
-                    LF_FehlerIdx = LF_FehlerIdx + 1
+                    If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                     KzSaveStop = True
                 End If
             End If
@@ -455,7 +455,7 @@ Partial Public Class PlanEx_Main
                     FehlerNr(LF_FehlerIdx) = 7
                     LF_FehlerX(LF_FehlerIdx) = 100
                     LF_FehlerY(LF_FehlerIdx) = j
-                    LF_FehlerIdx = LF_FehlerIdx + 1
+                    If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                     KzSaveStop = True
                 End If
             End If
@@ -549,7 +549,7 @@ Partial Public Class PlanEx_Main
                         FehlerNr(LF_FehlerIdx) = 8
                         LF_FehlerX(LF_FehlerIdx) = i
                         LF_FehlerY(LF_FehlerIdx) = j
-                        LF_FehlerIdx = LF_FehlerIdx + 1
+                        If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                         KzSaveStop = True
                     End If
                 End If
@@ -571,7 +571,7 @@ Partial Public Class PlanEx_Main
                 ' west of it. In any other orientation it needs the same directly east of it.
                 If GlAnl_GleisSymbol(i, j) = 3 Then
                     If GlAnl_Ausrichtung(i, j) = 0 Or GlAnl_Ausrichtung(i, j) = 1 Then
-                        If (GlAnl_GleisSymbol(i - 1, j) = 0) Or GlAnl_GleisSymbol(i - 1, j) = 12 Or GlAnl_GleisSymbol(i - 1, j) = 13 Or GlAnl_GleisSymbol(i - 1, j) = 14 Then
+                        If i > 0 AndAlso ((GlAnl_GleisSymbol(i - 1, j) = 0) Or GlAnl_GleisSymbol(i - 1, j) = 12 Or GlAnl_GleisSymbol(i - 1, j) = 13 Or GlAnl_GleisSymbol(i - 1, j) = 14) Then
                             '**********
                             '* nothin *
                             '**********
@@ -581,11 +581,11 @@ Partial Public Class PlanEx_Main
                             FehlerNr(LF_FehlerIdx) = 9
                             LF_FehlerX(LF_FehlerIdx) = i
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     Else
-                        If (GlAnl_GleisSymbol(i + 1, j) = 0) Or GlAnl_GleisSymbol(i + 1, j) = 12 Or GlAnl_GleisSymbol(i + 1, j) = 13 Or GlAnl_GleisSymbol(i + 1, j) = 14 Then
+                        If i < 100 AndAlso ((GlAnl_GleisSymbol(i + 1, j) = 0) Or GlAnl_GleisSymbol(i + 1, j) = 12 Or GlAnl_GleisSymbol(i + 1, j) = 13 Or GlAnl_GleisSymbol(i + 1, j) = 14) Then
                             '**********
                             '* nothin *
                             '**********
@@ -595,7 +595,7 @@ Partial Public Class PlanEx_Main
                             FehlerNr(LF_FehlerIdx) = 9
                             LF_FehlerX(LF_FehlerIdx) = i
                             LF_FehlerY(LF_FehlerIdx) = j
-                            LF_FehlerIdx = LF_FehlerIdx + 1
+                            If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                             KzSaveStop = True
                         End If
                     End If
@@ -621,7 +621,7 @@ Partial Public Class PlanEx_Main
                         FehlerNr(LF_FehlerIdx) = 10
                         LF_FehlerX(LF_FehlerIdx) = i
                         LF_FehlerY(LF_FehlerIdx) = j
-                        LF_FehlerIdx = LF_FehlerIdx + 1
+                        If LF_FehlerIdx < 100 Then LF_FehlerIdx = LF_FehlerIdx + 1
                         KzSaveStop = True
                     End If
                 End If
@@ -698,6 +698,7 @@ Partial Public Class PlanEx_Main
 
             ' Modal, so this sub returns only after the fault list is closed.
             FormNew.ShowDialog()
+            FormNew.Dispose()
         End If
 
 
