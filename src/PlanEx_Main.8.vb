@@ -46,6 +46,7 @@ Partial Public Class PlanEx_Main
         StreamRead = System.IO.File.OpenText(MyFile)
 
         ' Peek returns -1 only at the end of the stream, so every line up to the last is read.
+        Try
         While (StreamRead.Peek > -1)
             'Zeile lesen
             Zeile = StreamRead.ReadLine()
@@ -430,9 +431,10 @@ Partial Public Class PlanEx_Main
             End Select
 
         End While
-
+        Finally
         'Anlage-Datei schließen
         StreamRead.Close()
+        End Try
 
         'Spuren des Dienstplanes im Bearbeitungs-Modus wieder anzeigen False > True
         KzEckpunkte = True
