@@ -51,6 +51,21 @@ Public Class ExportTests
         Return If(Directory.Exists(Ordner), Directory.GetFiles(Ordner), {})
     End Function
 
+    ''' <summary>Klickt in Form11 den Knopf eines Steuerkreises und gibt die Objekt-Spalte der gezeigten Form15 zurück.</summary>
+    Private Shared Function Details(Knopf As String) As List(Of String)
+        Dim Zeilen As New List(Of String)
+        Programm.BeiDialog("Form15", Sub(d)
+                                         Zeilen.AddRange(CType(d, Form15).ListView1.Items.Cast(Of ListViewItem).Select(Function(z) z.SubItems(1).Text))
+                                         d.Close()
+                                     End Sub)
+        Programm.Ausfuehren(Sub()
+                                Using f As New Form11
+                                    Programm.Klick(f, Knopf & "_Click")
+                                End Using
+                            End Sub)
+        Return Zeilen
+    End Function
+
     <Fact>
     Public Sub Generieren_schreibt_Gleis_und_Steuerbloecke_und_Kontakte()
         Dim Gezeigt = Exportieren("ExportTest", "Form11")
@@ -64,6 +79,10 @@ Public Class ExportTests
             Gleise(f, &H374B4C42)
         Next
         Assert.Equal(60, File.ReadAllLines(PlanEx_Main.Pfad_PlanEx & "Anlagen\ExportTest.plx").Count(Function(z) z.StartsWith("Kontakt=")))
+        ' Form15 zählt die Kontaktadressen des Stellkreises fortlaufend.
+        Dim Nummern = Details("Button2").Where(Function(z) z.Contains("Kont.Adr. Nr. ")).Select(Function(z) z.Substring(z.LastIndexOf(" ") + 1)).ToList()
+        Assert.Equal(Enumerable.Range(1, Nummern.Count).Select(Function(n) n.ToString()), Nummern)
+        Assert.NotEmpty(Nummern)
     End Sub
 
     <Fact>
@@ -90,15 +109,17 @@ Public Class ExportTests
                      Enumerable.Range(0, 21).Select(Function(n) BitConverter.ToInt32(B, 20 + n * 148 + 104) & "/" & BitConverter.ToInt32(B, 20 + n * 148 + 116)))
     End Sub
 
-    ''' <summary>Bauausprägung 1: ohne Bahnübergang und Kontakte; 2: nur Gleisblöcke.</summary>
+    ''' <summary>Bauausprägung 1: ohne Bahnübergang und Kontakte; 2: nur Gleisblöcke, auch ohne Dienstplan.</summary>
     <Theory>
     <InlineData(1)>
     <InlineData(2)>
     Public Sub Bauauspraegung_laesst_Bahnuebergang_Steuerbloecke_und_Kontakte_aus(Art As Integer)
         Dim Anlage = "ExportBau" & Art
-        Assert.Single(Exportieren(Anlage, "Form11", Function(t) t.Replace("BauAuspraegung=0", "BauAuspraegung=" & Art)))
+        Assert.Single(Exportieren(Anlage, "Form11", Function(t) If(Art = 2, Text.RegularExpressions.Regex.Replace(t, "DienstPlan\w*=[^\n]*\n", ""), t).Replace("BauAuspraegung=0", "BauAuspraegung=" & Art)))
         Assert.Equal(12, Gleise(Assert.Single(Bloecke(Anlage, "Track")), &H364B4C42))
         Assert.Equal(If(Art = 1, 3, 0), Bloecke(Anlage, "Street").Length)
         Assert.DoesNotContain(File.ReadAllLines(Path.Combine(Programm.StandIn, Anlage & ".plx")), Function(z) z.StartsWith("Kontakt="))
+        ' Ohne Dienstplan zeigt der Master-Kreis eine leere Anmeldung.
+        If Art = 2 Then Assert.DoesNotContain(Details("Button4"), Function(z) z.StartsWith("W Anmeldung"))
     End Sub
 End Class
