@@ -98,6 +98,23 @@ Public Class EditorTests
         Assert.True(PlanEx_Main.KzSaveStop)
         Assert.Equal(8, PlanEx_Main.GlAnl_FehlerNr(6, 10))
         Assert.Equal({"Nr.008;X=006;Y=010", "Nr.008;X=008;Y=012"}, Liste.Select(Function(z) z.Substring(0, 18)))
+
+        ' Eine Diagonale (W+L) am oberen Rand ist West-Ende von Zeile 0: gemeldet wird der Rand.
+        Dim r = Editor()
+        Liste.Clear()
+        Programm.BeiDialog("Form7", Sub(d)
+                                        Liste.AddRange(CType(d, Form7).ListBox1.Items.Cast(Of String))
+                                        d.Close()
+                                    End Sub)
+        Programm.Ausfuehren(Sub()
+                                r.RadioButton2.Checked = True : r.RadioButton1.Checked = True
+                                r.RadioButton4.Checked = True : r.RadioButton3.Checked = True
+                                Setze(r, 2, 5, 0)
+                                PlanEx_Main.P52_AnlagenValidierung(r)
+                                r.Close()
+                            End Sub)
+        Assert.True(PlanEx_Main.KzSaveStop)
+        Assert.Equal({"Nr.004;X=005;Y=000"}, Liste.Select(Function(z) z.Substring(0, 18)))
     End Sub
 
     <Fact>
