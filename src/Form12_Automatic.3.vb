@@ -232,6 +232,9 @@ Partial Public Class Form12_Automatic
 
                                 Case XmlNodeType.Element
                                     XmlTextWriter1.WriteStartElement(Xml_Name(i))
+                                    If Not (Xml_NodeType(i + 1) = XmlNodeType.Attribute) And Xml_KzLeer(i) = True Then
+                                        XmlTextWriter1.WriteEndElement()
+                                    End If
 
                                 Case XmlNodeType.Attribute
 

@@ -571,6 +571,10 @@ Partial Public Class Form12_Automatic
                                 Case 1
                                     'Element-Anfang einfügen
                                     writer.WriteStartElement(Xml_Name(y))
+                                    If Xml_NodeType(y + 1) <> 2 And Xml_KzLeer(y) Then
+                                        'Element-Ende einfügen
+                                        writer.WriteEndElement()
+                                    End If
                                 Case 2
                                     'Attributsmerkmale und -werte einfügen
                                     writer.WriteAttributeString(Xml_Name(y), Xml_Value(y))
