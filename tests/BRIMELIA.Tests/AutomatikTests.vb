@@ -35,10 +35,15 @@ Public Class AutomatikTests
         Dim NeuDatei = Vorbereiten()
         Assert.Equal("Beispiel", F.TextBox1.Text)
         File.Delete(NeuDatei)
+        ' ein leeres Element ohne Attribute in Gleis 1 wird geschlossen weitergegeben
+        Dim Quelle = NeuDatei.Replace("_Neu.anl3", ".anl3")
+        File.WriteAllText(Quelle, File.ReadAllText(Quelle).Replace("5000"" z=""-100.1"">Pos</Vektor>" & vbLf, "5000"" z=""-100.1"">Pos</Vektor><Leer/>" & vbLf))
         Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
         Assert.Empty(Programm.Meldungen)
         Dim Doc As New XmlDocument
         Doc.Load(NeuDatei)
+        Assert.NotNull(Doc.SelectSingleNode("//Gleis[@GleisID='1']/Leer"))
+        Assert.Null(Doc.SelectSingleNode("//Gleis//Gleis"))
         Assert.Equal("10000", Doc.SelectSingleNode("//Gleis[@GleisID='1']/Vektor/@x").Value)
         ' Weichen-Gleis 3: zwei Weichenkontakte auf Gleis 2 verweisen auf sein neues Kontakt-Ziel
         Dim Ziel = Doc.SelectSingleNode("//Gleis[@GleisID='3']/KontaktZiel").InnerText
