@@ -163,6 +163,23 @@ Public Class EditorTests
         Assert.Equal(3, PlanEx_Main.GlAnl_Ausrichtung(8, 20))
         Assert.Equal(0, PlanEx_Main.GlAnl_GleisSymbol(12, 20))
         Assert.False(PlanEx_Main.KzSaveStop)      ' die gespiegelte Kopie ist gültig angeschlossen
+
+        ' Kopie ohne Spiegelung eine Zelle nach rechts: wo Ziel und Quelle sich decken, bleibt die Kopie.
+        Dim r = Editor()
+        Programm.BeiDialog("Form6", Sub(d)
+                                        CType(d, Form6).RadioButton2.Checked = True
+                                        Programm.Klick(d, "Button1_Click")
+                                    End Sub)
+        Programm.Ausfuehren(Sub()
+                                Bahnhof(r)
+                                r.BlockModusToolStripMenuItem.Checked = True
+                                Klicke(r, 5, 10)
+                                Klicke(r, 13, 12)
+                                Klicke(r, 6, 10)
+                                r.Close()
+                            End Sub)
+        Assert.Equal(5, PlanEx_Main.Block_Funkt)
+        Assert.Equal({0, 0, 4, 2, 1}, {PlanEx_Main.GlAnl_GleisSymbol(5, 10), PlanEx_Main.GlAnl_GleisSymbol(6, 10), PlanEx_Main.GlAnl_GleisSymbol(7, 10), PlanEx_Main.GlAnl_GleisSymbol(8, 11), PlanEx_Main.GlAnl_GleisSymbol(9, 12)})
     End Sub
 
 End Class
