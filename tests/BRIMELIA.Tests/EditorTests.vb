@@ -98,6 +98,23 @@ Public Class EditorTests
         Assert.True(PlanEx_Main.KzSaveStop)
         Assert.Equal(8, PlanEx_Main.GlAnl_FehlerNr(6, 10))
         Assert.Equal({"Nr.008;X=006;Y=010", "Nr.008;X=008;Y=012"}, Liste.Select(Function(z) z.Substring(0, 18)))
+
+        ' Eine Diagonale (W+L) am oberen Rand ist West-Ende von Zeile 0: gemeldet wird der Rand.
+        Dim r = Editor()
+        Liste.Clear()
+        Programm.BeiDialog("Form7", Sub(d)
+                                        Liste.AddRange(CType(d, Form7).ListBox1.Items.Cast(Of String))
+                                        d.Close()
+                                    End Sub)
+        Programm.Ausfuehren(Sub()
+                                r.RadioButton2.Checked = True : r.RadioButton1.Checked = True
+                                r.RadioButton4.Checked = True : r.RadioButton3.Checked = True
+                                Setze(r, 2, 5, 0)
+                                PlanEx_Main.P52_AnlagenValidierung(r)
+                                r.Close()
+                            End Sub)
+        Assert.True(PlanEx_Main.KzSaveStop)
+        Assert.Equal({"Nr.004;X=005;Y=000"}, Liste.Select(Function(z) z.Substring(0, 18)))
     End Sub
 
     <Fact>
@@ -146,6 +163,23 @@ Public Class EditorTests
         Assert.Equal(3, PlanEx_Main.GlAnl_Ausrichtung(8, 20))
         Assert.Equal(0, PlanEx_Main.GlAnl_GleisSymbol(12, 20))
         Assert.False(PlanEx_Main.KzSaveStop)      ' die gespiegelte Kopie ist gültig angeschlossen
+
+        ' Kopie ohne Spiegelung eine Zelle nach rechts: wo Ziel und Quelle sich decken, bleibt die Kopie.
+        Dim r = Editor()
+        Programm.BeiDialog("Form6", Sub(d)
+                                        CType(d, Form6).RadioButton2.Checked = True
+                                        Programm.Klick(d, "Button1_Click")
+                                    End Sub)
+        Programm.Ausfuehren(Sub()
+                                Bahnhof(r)
+                                r.BlockModusToolStripMenuItem.Checked = True
+                                Klicke(r, 5, 10)
+                                Klicke(r, 13, 12)
+                                Klicke(r, 6, 10)
+                                r.Close()
+                            End Sub)
+        Assert.Equal(5, PlanEx_Main.Block_Funkt)
+        Assert.Equal({0, 0, 4, 2, 1}, {PlanEx_Main.GlAnl_GleisSymbol(5, 10), PlanEx_Main.GlAnl_GleisSymbol(6, 10), PlanEx_Main.GlAnl_GleisSymbol(7, 10), PlanEx_Main.GlAnl_GleisSymbol(8, 11), PlanEx_Main.GlAnl_GleisSymbol(9, 12)})
     End Sub
 
 End Class
