@@ -193,8 +193,8 @@ MarkeZuegeOk:
     Private Sub P04_AufbereitenZielKonflikteWeichen(ByRef KzFunkt As Char, ByRef d As Byte, ByRef z As Byte, ByRef SpalteZielKonflikt As String, ByRef SpalteWeichen As String)
 
         Dim WeiSpalteTrennZeichen As Char = " "                                     'für Trennung der Einzelweichen-Gruppen (>1 Weiche) in Spalte 10
-        Dim FZero As Byte
-        Dim TCpt As Byte
+        Dim WegAnfang As Byte
+        Dim WegEnde As Byte
 
         ' 677 slots cover every index that P06 turns into two letters, 0 ("AA") to 675 ("ZZ").
         Dim WegVerarbeiten() As Char = New Char(676) {}
@@ -236,44 +236,44 @@ MarkeZuegeOk:
         If DiPla_ZweitWeg(d) = True Then
             Select Case KzFunkt
                 Case "Z"
-                    For FZero = 0 To DiPla_DimWeg
+                    For WegAnfang = 0 To DiPla_DimWeg
                         ' 128 in Weg_X separates the A part from the Z part of a two-part route.
                         ' The Z part starts right after it and runs to DiPla_DimWeg.
-                        If DiPla_Weg_X(d, z, FZero) = 128 Then
-                            FZero += 1
+                        If DiPla_Weg_X(d, z, WegAnfang) = 128 Then
+                            WegAnfang += 1
                             Exit For
                         End If
                     Next
-                    TCpt = DiPla_DimWeg
+                    WegEnde = DiPla_DimWeg
                 Case "A"
-                    FZero = 0
+                    WegAnfang = 0
                     ' The A part runs from 0 up to the separator. The separator is not listed as a
                     ' switch because its X is not below 128.
-                    For TCpt = 0 To DiPla_DimWeg
-                        If DiPla_Weg_X(d, z, TCpt) = 128 Then Exit For
+                    For WegEnde = 0 To DiPla_DimWeg
+                        If DiPla_Weg_X(d, z, WegEnde) = 128 Then Exit For
                     Next
                 Case Else
-                    FZero = 0
-                    TCpt = 0
-            End Select               'FZero = Start, TCpt = stop sonst
+                    WegAnfang = 0
+                    WegEnde = 0
+            End Select               'WegAnfang = Start, WegEnde = stop sonst
         Else
-            FZero = 0
-            TCpt = DiPla_DimWeg
+            WegAnfang = 0
+            WegEnde = DiPla_DimWeg
         End If
         'sofern (nur) B-Weg
-        If FZero = 0 And TCpt = 0 Then
+        If WegAnfang = 0 And WegEnde = 0 Then
             Exit Sub
         End If
 
         'Weg per Filter durchsuchen
-        For FCpt As Short = FZero To TCpt
+        For WegPos As Short = WegAnfang To WegEnde
 
             ' 255 marks a removed element and ends the scan, so nothing after it is listed.
-            If DiPla_Weg_X(d, z, FCpt) = 255 Then Exit Sub      'Dummy für entfernt (Stop-Schild/Warten/vorb. abgeschl. EEP-Gleisvektor)
+            If DiPla_Weg_X(d, z, WegPos) = 255 Then Exit Sub      'Dummy für entfernt (Stop-Schild/Warten/vorb. abgeschl. EEP-Gleisvektor)
             'Weichen
-            If DiPla_Weg_V(d, z, FCpt) = "A" And DiPla_Weg_X(d, z, FCpt) < 128 Then
-                SpalteWeichen &= WeiSpalteTrennZeichen & GlAnl_LfdWeicheId(DiPla_Weg_X(d, z, FCpt), DiPla_Weg_Y(d, z, FCpt)).ToString
-                SpalteWeichen &= "(" & DiPla_Weg_W(d, z, FCpt) & ")"
+            If DiPla_Weg_V(d, z, WegPos) = "A" And DiPla_Weg_X(d, z, WegPos) < 128 Then
+                SpalteWeichen &= WeiSpalteTrennZeichen & GlAnl_LfdWeicheId(DiPla_Weg_X(d, z, WegPos), DiPla_Weg_Y(d, z, WegPos)).ToString
+                SpalteWeichen &= "(" & DiPla_Weg_W(d, z, WegPos) & ")"
                 ' The first switch gets a leading space and later ones a comma, e.g. "
                 ' 12(1),15(0)". Each call starts again with a space.
                 WeiSpalteTrennZeichen = ","
