@@ -25,7 +25,7 @@ Partial Public Class PlanEx_Main
 		Dim AktStart_X As Short = 0
 		Dim AkzZaehler As Short
 		Dim Zaehler As Short = 0
-		Dim Dummy_Y As Short = 0
+		Dim Streifen_X As Short = 0
 		Dim AktStart_Y As Short = 0
 
 		'Grundsymbole
@@ -88,10 +88,10 @@ Partial Public Class PlanEx_Main
 			' Cells sit side by side in one row, so cell n starts at n times the cell width. For
 			' size 35, cell 5 covers x 175 to 209. The largest offset used is 23 * 51 = 1173, well
 			' inside the range of Short.
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			' Copies only the one cell rectangle, in pixels, from the strip to the top left corner
 			' of the target slot. The target image keeps its own size.
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
@@ -106,10 +106,10 @@ Partial Public Class PlanEx_Main
 			' size block and is raised to 1, 2 and 3 before the following blocks.
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 1))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -120,10 +120,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 2))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -134,10 +134,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 3))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -148,10 +148,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 4))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -164,10 +164,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 23
 			TempGraphics = Graphics.FromImage(GlSym_WeiStra(AkzZaehler, AktStart_X))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -187,10 +187,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 0))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -201,10 +201,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 1))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -215,10 +215,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 2))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -229,10 +229,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 3))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -243,10 +243,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 4))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -257,10 +257,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 23
 			TempGraphics = Graphics.FromImage(GlSym_WeiStra(AkzZaehler, AktStart_X))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -279,10 +279,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 0))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -293,10 +293,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 1))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -307,10 +307,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 2))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -321,10 +321,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 3))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -335,10 +335,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 4))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -349,10 +349,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 23
 			TempGraphics = Graphics.FromImage(GlSym_WeiStra(AkzZaehler, AktStart_X))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -372,10 +372,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 0))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -386,10 +386,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 1))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -400,10 +400,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 2))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -414,10 +414,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 3))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -428,10 +428,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 15
 			TempGraphics = Graphics.FromImage(GlSym_Bild(AkzZaehler, AktStart_X, 4))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -442,10 +442,10 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 23
 			TempGraphics = Graphics.FromImage(GlSym_WeiStra(AkzZaehler, AktStart_X))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 		Next AktStart_X
@@ -512,9 +512,9 @@ Partial Public Class PlanEx_Main
 		For AktStart_X = 0 To 11
 			TempGraphics = Graphics.FromImage(GlSym_Steu(AktStart_X))
 
-			Dummy_Y = AktStart_X * (AktBreite)
+			Streifen_X = AktStart_X * (AktBreite)
 
-			Dim Quadrat As Rectangle = New Rectangle(Dummy_Y, AktStart_Y, AktBreite, AktHoehe)
+			Dim Quadrat As Rectangle = New Rectangle(Streifen_X, AktStart_Y, AktBreite, AktHoehe)
 			TempGraphics.DrawImage(MyBitmap, 0, 0, Quadrat, GraphicsUnit.Pixel)
 			TempGraphics.Dispose()
 
