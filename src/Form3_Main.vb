@@ -186,11 +186,6 @@ Public Class Form3_Main
             Me.Close()
             Exit Sub
         End Try
-        If SigF2.Length = 0 Then
-            MessageBox.Show("PlanEx findet in den EEP-Resourcen zwar den Ordner '...\Signale\SIGNALE'  darin aber keinerlei Signale! Bitte die EEP-Installation überprüfen! Ggf. in EEP ein Resourcen-Unpack durchführen!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-            Me.Close()
-            Exit Sub
-        End If
         'Anzahl aller Signale
         PlanEx_Main.SignaleAnz = SigF2.Length - 1
         ReDim PlanEx_Main.Signale(PlanEx_Main.SignaleAnz)
