@@ -85,10 +85,11 @@ Public Class EditorTests
         Programm.Ausfuehren(Sub() PlanEx_Main.P52_AnlagenValidierung(f))
         Assert.False(PlanEx_Main.KzSaveStop)
 
-        Programm.BeiDialog("Form7", Sub(d)
-                                        Liste.AddRange(CType(d, Form7).ListBox1.Items.Cast(Of String))
-                                        d.Close()
-                                    End Sub)
+        Dim Fehlerliste As Action(Of Form) = Sub(d)
+                                                 Liste.AddRange(CType(d, Form7).ListBox1.Items.Cast(Of String))
+                                                 d.Close()
+                                             End Sub
+        Programm.BeiDialog("Form7", Fehlerliste)
         Programm.Ausfuehren(Sub()
                                 Klicke(f, 7, 11)                         ' Diagonale anwählen ...
                                 Programm.Klick(f, "Button16_Click")      ' ... und löschen
@@ -102,10 +103,7 @@ Public Class EditorTests
         ' Eine Diagonale (W+L) am oberen Rand ist West-Ende von Zeile 0: gemeldet wird der Rand.
         Dim r = Editor()
         Liste.Clear()
-        Programm.BeiDialog("Form7", Sub(d)
-                                        Liste.AddRange(CType(d, Form7).ListBox1.Items.Cast(Of String))
-                                        d.Close()
-                                    End Sub)
+        Programm.BeiDialog("Form7", Fehlerliste)
         Programm.Ausfuehren(Sub()
                                 r.RadioButton2.Checked = True : r.RadioButton1.Checked = True
                                 r.RadioButton4.Checked = True : r.RadioButton3.Checked = True
