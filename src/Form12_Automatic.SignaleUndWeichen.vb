@@ -515,6 +515,7 @@ Partial Public Class Form12_Automatic
         Dim ZugEin As Boolean
         Dim SigEin As Boolean
         Dim Empty As Boolean
+        Dim FuhrparkLeer As Boolean
         ' The parameterless UTF8Encoding writes no byte order mark.
         Dim UTF8WithoutBOM As New System.Text.UTF8Encoding
         Dim y As Long
@@ -553,6 +554,7 @@ Partial Public Class Form12_Automatic
                 ' Fuhrpark content, then the rebuilt fleet, then the closing tag.
                 Case System.Xml.XmlNodeType.EndElement     'Fuhrpark ---->
                     If reader.Name = "Fuhrpark" Then 'Wenn readen =  Fuhrpark, dann ....
+FuhrparkEnde:
                         'ersetze Fuhrpark, er wird neu aufgebaut:
                         'Fuhrpark dazu wird gelöscht:
                         FuhrparkEin = False
@@ -678,6 +680,10 @@ Partial Public Class Form12_Automatic
                             Xml_Index = Xml_Index + 1
                         Next x
                         Xml_Index = 0
+                        ' A self-closing Fuhrpark has no end tag. It is buffered as open and ended
+                        ' after its attributes, as <Fuhrpark></Fuhrpark> would be.
+                        FuhrparkLeer = Empty
+                        Empty = False
                     End If
 
                     If FuhrparkEin Then
@@ -693,6 +699,7 @@ Partial Public Class Form12_Automatic
                             Xml_KzLeer(Xml_Index) = Empty
                             Call P13_NaechsterTabellenPlatz(Xml_Index, Xml_Dim)
                         Loop
+                        If FuhrparkLeer Then GoTo FuhrparkEnde
                     Else
                         'Write Arttributsname:
                         writer.WriteStartElement(reader.Name)

@@ -64,6 +64,12 @@ Public Class AutomatikTests
         File.Delete(NeuDatei)
         Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
         Assert.Equal(Erster, File.ReadAllText(NeuDatei))
+        ' ein leerer zweiter Fuhrpark geht wie <Fuhrpark></Fuhrpark> durch, was ihm folgt, bleibt
+        File.WriteAllText(Quelle, File.ReadAllText(Quelle).Replace("</Fuhrpark>", "</Fuhrpark><Fuhrpark FuhrparkID=""2""/>"))
+        File.Delete(NeuDatei)
+        Programm.Ausfuehren(Sub() Programm.Klick(F, "Button5_Click"))
+        Doc.Load(NeuDatei)
+        Assert.NotNull(Doc.SelectSingleNode("/sutrackp/Fuhrpark[@FuhrparkID='2']/following-sibling::Options"))
     End Sub
 
     <Fact>
