@@ -440,13 +440,20 @@ Partial Public Class Form10_Export
         ' to the even neighbour.
         HScrollBar1.Value = CInt(HScrollBar1.Maximum / 2)
         ' 517 is half of 1034, so this equals half of the unclamped Maximum, e.g. DiffHöhe 256
-        ' gives 389 of 778. It stays within range only while DiffHöhe is at most 1034.
+        ' gives 389 of 778. Beyond a DiffHöhe of 1034 it is negative, but the negative Maximum set
+        ' above has lowered Minimum with it, so it stays within range.
         VScrollBar1.Value = CInt(517.0# - DiffHöhe / 2)
         PictureBox1.Location = PicBoxPos
 
         ' bei allen künftigen anderen Merkmalen des Gleisplanes die vergrößerte Version
         HScrollBar2.Maximum = CInt(2212 - DiffBreite)
+        If HScrollBar2.Maximum < 1 Then
+            HScrollBar2.Maximum = 1
+        End If
         VScrollBar2.Maximum = CInt(1034 - DiffHöhe)
+        If VScrollBar2.Maximum < 1 Then
+            VScrollBar2.Maximum = 1
+        End If
 
         HScrollBar2.Value = 0
         VScrollBar2.Value = 0

@@ -341,7 +341,13 @@ Partial Public Class Form10_Export
 
             ' Every cell except the leftmost one looks for a predecessor in the cell to its left.
             ' The first part links into that cell from direction 4, and later parts link to the
-            ' part just written.
+            ' part just written. Without a neighbour, the first part has no start link.
+            VerbAnf_ID = 0
+            VerbAnf_Sig = 0
+            If j > 0 Then
+                VerbAnf_ID = Gleis_ID - 1
+                VerbAnf_Sig = LfdSigNr(VerbAnf_ID)
+            End If
             If Not x = xl Then
                 'Bei der ersten X-Zelle eines Gleises muss der Vorgänger gesucht werden:
                 X_Adr = x - 1
@@ -365,6 +371,14 @@ Partial Public Class Form10_Export
                     P14_KorrFolgeAnf(s, r, i, Gleissymbol, KonAnfAusr, 4, ErstFolge1)
                 End If
 
+            End If
+            ' Without a neighbour to the right, the last part has no end link and earlier parts link
+            ' to the next part.
+            VerbEnd_ID = 0
+            VerbEnd_Sig = 0
+            If j < 9 AndAlso Not GlSym_BahnstGlTeile(j + 1) = 0 Then
+                VerbEnd_ID = Gleis_ID + 1
+                VerbEnd_Sig = LfdSigNr(VerbEnd_ID)
             End If
             If Not x = xh Then
                 'Bei der letzten X-Zelle eines Gleises muss der Nachbarblock des Nachfolgers gesucht werden:

@@ -786,9 +786,9 @@ Partial Public Class Form10_Export
                 Next GlAnl_X
 
                 'eigene Wegseite Wartende
-                For Lauf = Zaehler + 1 To AnzZielKonflikte
+                For Lauf = Zaehler To AnzZielKonflikte
                     ' The second side's own entries start after the counted ones. Example: three
-                    ' counted elements give Zaehler 3, so reading starts at index 4.
+                    ' counted elements give Zaehler 3, so reading starts at index 3.
                     If DiPla_WeiStraKonflikte(DiPla_Index_Gl, ZielMax, Lauf) = 999 Then Exit For
                     Kon_ZielTyp = "R"
                     Kon_Typ = "W"

@@ -93,20 +93,53 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>Bahnsteige zu 3 Teilen (LaengeBahnst 200) hinter dem Bogen und hinter der Geraden, dort zwei
-    ''' nebeneinander, Prellböcke östlich: jedes Gleis verweist mit Anfang und Ende auf das Gleis, das dort anstößt.</summary>
+    ''' nebeneinander, Prellböcke östlich, dazu einer ohne Nachbarn am linken Rand: jedes Gleis verweist mit Anfang
+    ''' und Ende auf das Gleis, das dort anstößt (0: keines).</summary>
     <Fact>
     Public Sub Bahnsteige_verweisen_auf_die_anstossenden_Gleise()
         Dim Rest = ",Mark=0,Fehl=000,StartZiel=255,AlsZielDefiniert=0,ZielKonflikt=0,WeicheNr=000,AlsStartDefiniert=0" & vbCrLf
         Exportieren("ExportBahnsteig", "Form11", Function(t) t.Replace("LaengeBahnst=0000,00", "LaengeBahnst=0200,00").Replace("GlxHigh=014", "GlxHigh=016") _
             .Replace("X=014,Y=010,Sym=03", "X=014,Y=010,Sym=12").Replace("X=014,Y=009,Sym=03", "X=014,Y=009,Sym=12").Replace("StaZiGleis=X=011",
-                "GleisSymbol=X=015,Y=010,Sym=13,Ausr=0" & Rest & "GleisSymbol=X=016,Y=010,Sym=03,Ausr=0" & Rest & "GleisSymbol=X=015,Y=009,Sym=03,Ausr=0" & Rest & "StaZiGleis=X=011"))
+                "GleisSymbol=X=010,Y=009,Sym=12,Ausr=0" & Rest & "GleisSymbol=X=015,Y=010,Sym=13,Ausr=0" & Rest & "GleisSymbol=X=016,Y=010,Sym=03,Ausr=0" & Rest & "GleisSymbol=X=015,Y=009,Sym=03,Ausr=0" & Rest & "StaZiGleis=X=011"))
         Dim Datei = Assert.Single(Bloecke("ExportBahnsteig", "Track"))
-        ' Zeile 9: Bogen 1-3, Bahnsteig 4-6, Prellbock 7; Zeile 10: Prellbock 8, Gerade 9, Weiche 10-13, Gerade 14,
-        ' Bahnsteige 15-17 und 18-20, Prellbock 21; dazu der Bahnübergang. Anfang-/End-Verweis: Byte 104/116 des Gleises.
-        Assert.Equal(22, Gleise(Datei, &H364B4C42))
+        ' Zeile 9: Bahnsteig 1-3, Bogen 4-6, Bahnsteig 7-9, Prellbock 10; Zeile 10: Prellbock 11, Gerade 12, Weiche 13-16,
+        ' Gerade 17, Bahnsteige 18-20 und 21-23, Prellbock 24; dazu der Bahnübergang. Anfang-/End-Verweis: Byte 104/116 des Gleises.
+        Assert.Equal(25, Gleise(Datei, &H364B4C42))
         Dim B = File.ReadAllBytes(Datei)
-        Assert.Equal({"4/2", "1/3", "2/13", "1/5", "4/6", "5/7", "6/0", "9/0", "8/10", "9/11", "10/14", "10/13", "12/3", "11/15", "14/16", "15/17", "16/18", "17/19", "18/20", "19/21", "20/0"},
-                     Enumerable.Range(0, 21).Select(Function(n) BitConverter.ToInt32(B, 20 + n * 148 + 104) & "/" & BitConverter.ToInt32(B, 20 + n * 148 + 116)))
+        Assert.Equal({"0/2", "1/3", "2/0", "7/5", "4/6", "5/16", "4/8", "7/9", "8/10", "9/0", "12/0", "11/13", "12/14", "13/17", "13/16", "15/6", "14/18", "17/19", "18/20", "19/21", "20/22", "21/23", "22/24", "23/0"},
+                     Enumerable.Range(0, 24).Select(Function(n) BitConverter.ToInt32(B, 20 + n * 148 + 104) & "/" & BitConverter.ToInt32(B, 20 + n * 148 + 116)))
+    End Sub
+
+    ''' <summary>Zweite Wegseite: Zeile 1 fährt erst westwärts zum Prellbock, nach der Marke 128 über die Weiche zu Ziel 1.
+    ''' Der Konflikt mit Ziel 2 liegt nur auf der zweiten Seite: seine wartende Weiche bekommt einen Kontakt mehr (69 statt 68).</summary>
+    <Fact>
+    Public Sub Zweite_Wegseite_meldet_ihre_eigene_Konfliktweiche()
+        Dim Weg = String.Join(vbLf, {"X=011,Y=010,N=0,M=1,S=0,V=G,W=M,R=W", "X=010,Y=010,N=0,M=1,S=0,V=G,W=M,R=W", "X=128,Y=128,N=0,M=0,S=0,V=X,W=X,R=X",
+                                      "X=012,Y=010,N=0,M=1,S=0,V=A,W=M,R=O", "X=013,Y=010,N=0,M=1,S=0,V=G,W=M,R=O", "X=255,Y=255,N=0,M=0,S=0,V=X,W=X,R=X"}.
+                                 Select(Function(w, n) "DienstPlan=Index=000,ZielGleisIndex=000,WegIndex=00" & n & "," & w & ",K=999")) & vbLf
+        Dim Gezeigt = Exportieren("ExportZweit", "Form11", Function(t) Text.RegularExpressions.Regex.Replace(t.Replace("Index=000,ZweitWeg=False", "Index=000,ZweitWeg=True") _
+            .Replace("Index=000,ZielGleisIndex=000,ZielGleis=001" & vbLf, "Index=000,ZielGleisIndex=000,ZielGleis=001" & vbLf & "DienstPlan=Index=000,ZielGleisIndex=000,KonflikteZiel=002" & vbLf),
+            "(DienstPlan=Index=000,ZielGleisIndex=000,WegIndex=[^\n]*\n)+", Weg))
+        Assert.Contains("Kontakte: 69", Assert.Single(Gezeigt))
+    End Sub
+
+    ''' <summary>Auf einem 4K-Schirm öffnet der Export; die Bildlaufleisten der vergrößerten Ansicht stehen auf 0.</summary>
+    <Fact>
+    Public Sub Export_oeffnet_auf_grossem_Bildschirm()
+        Dim Breite = PlanEx_Main.BildBreite, Hoehe = PlanEx_Main.BildHöhe
+        PlanEx_Main.BildBreite = 3840
+        PlanEx_Main.BildHöhe = 2160
+        Try
+            Programm.Ausfuehren(Sub()
+                                    Using f As New Form10_Export
+                                        f.Show()
+                                        Assert.Equal(0, f.HScrollBar2.Value + f.VScrollBar2.Value)
+                                    End Using
+                                End Sub)
+        Finally
+            PlanEx_Main.BildBreite = Breite
+            PlanEx_Main.BildHöhe = Hoehe
+        End Try
     End Sub
 
     ''' <summary>Bauausprägung 1: ohne Bahnübergang und Kontakte; 2: nur Gleisblöcke, auch ohne Dienstplan.</summary>
